@@ -376,11 +376,13 @@ Module Module1
     Private PortNumber As Integer = 5001
     Private Prompted As Boolean = False
     ''' <summary>
-    ''' Returns as soon as the listener thread is started. The thread then runs for the life of the
-    ''' process.
+    ''' Starts the listener thread, which then runs for the life of the process, and runs the main
+    ''' form until the program ends.
     ''' </summary>
     Sub Main()
         StartListener()
+        frmClient.软件正常启动 = True
+        Application.Run(frmClient)
     End Sub
 
     Private Sub StartListener()

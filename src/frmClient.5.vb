@@ -301,7 +301,7 @@ Partial Public Class frmClient
     End Sub
 
 
-    Private Sub TabControl1_Click()
+    Private Sub TabControl1_Click() Handles TabControl1.Click
         ' Tabs are matched by caption text, so renaming a tab breaks this mapping. Child nodes 0,
         ' 1 and 2 must stay in the order address, protocol, SNTP.
         If TabControl1.SelectedTab.Text = "网口地址参数" Then
