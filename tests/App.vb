@@ -1,0 +1,82 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs the program once per test run, as Module1.Main does, on its own UI thread, and lets tests
+''' reach its forms there. Modal dialogs and message boxes are answered from the test thread.
+''' </summary>
+Public Class App
+    Public Shared ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
+    Public Shared Main As SocketClient.frmClient
+    Public Shared StartBoxSeen As Boolean
+    Shared ReadOnly Lock As New Object
+
+    ''' <summary>
+    ''' The SETUP.ini and parameter file the start job reads; written before the first start.
+    ''' </summary>
+    Public Shared Sub Start()
+        SyncLock Lock
+            If Main IsNot Nothing Then Return
+            File.WriteAllText(Path.Combine(Dir, "start.enetprj"), "A0000:010.020.030.040" & vbCrLf & "A1000:MODBUS S连接" & vbCrLf)
+            File.WriteAllText(Path.Combine(Dir, "SETUP.ini"), "路径：" & Path.Combine(Dir, "start.enetprj") & vbCrLf & "COM：1" & vbCrLf & "Baud：57600" & vbCrLf &
+                              "Com Type:RS232" & vbCrLf & "Enet IP:127.000.000.001" & vbCrLf & "Enet M:IP" & vbCrLf)
+            Environment.CurrentDirectory = Dir
+            Dim t As New Thread(Sub() GetType(SocketClient.frmClient).Assembly.GetType("SocketClient.Module1").GetMethod("Main", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing))
+            t.IsBackground = True
+            t.SetApartmentState(ApartmentState.STA)
+            t.Start()
+            Main = Wait(Function() Application.OpenForms.OfType(Of SocketClient.frmClient).FirstOrDefault(Function(f) f.IsHandleCreated), False)
+            CloseForm(Function(f) TypeOf f Is SocketClient.AboutBox1)
+            StartBoxSeen = True
+        End SyncLock
+    End Sub
+
+    ''' <summary>Waits up to 15 s for a value that is not Nothing.</summary>
+    Public Shared Function Wait(Of T)(ByVal probe As Func(Of T), Optional ByVal onUi As Boolean = True) As T
+        Dim until = DateTime.Now.AddSeconds(15)
+        Do
+            Dim v As T = If(onUi, Ui(probe), probe())
+            If v IsNot Nothing AndAlso Not v.Equals(False) Then Return v
+            If DateTime.Now > until Then Throw New TimeoutException("waited in vain")
+            Thread.Sleep(50)
+        Loop
+    End Function
+
+    Public Shared Function Ui(Of T)(ByVal f As Func(Of T)) As T
+        Return CType(Main.Invoke(f), T)
+    End Function
+
+    Public Shared Sub Ui(ByVal a As Action)
+        Main.Invoke(a)
+    End Sub
+
+    ''' <summary>Starts a handler that may open a modal dialog, without waiting for it.</summary>
+    Public Shared Sub Post(ByVal a As Action)
+        Main.BeginInvoke(a)
+    End Sub
+
+    Public Shared Function FindForm(ByVal match As Func(Of Form, Boolean)) As Form
+        Return Wait(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso match(f)))
+    End Function
+
+    Public Shared Sub CloseForm(ByVal match As Func(Of Form, Boolean))
+        Dim f = FindForm(match)
+        Ui(Sub() f.Close())
+    End Sub
+
+    ''' <summary>Waits for a message box, answers it with the given button and returns its text.</summary>
+    Public Shared Function Answer(ByVal result As DialogResult) As String
+        Dim box = FindForm(Function(f) f.GetType().Name = "MessageBoxForm")
+        Return Ui(Function()
+                      Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
+                      Dim buttons = CType(box.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box), Button())
+                      buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = result).PerformClick()
+                      Return text
+                  End Function)
+    End Function
+End Class
+
+<CollectionDefinition("App")>
+Public Class AppCollection
+End Class
