@@ -10,6 +10,8 @@ Public Class App
     Public Shared ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
     Public Shared Main As SocketClient.frmClient
     Public Shared StartBoxSeen As Boolean
+    ''' <summary>What the main form showed when the about box came up after the start.</summary>
+    Public Shared AtStart As String()
     Shared ReadOnly Lock As New Object
 
     ''' <summary>
@@ -27,6 +29,9 @@ Public Class App
             t.SetApartmentState(ApartmentState.STA)
             t.Start()
             Main = Wait(Function() Application.OpenForms.OfType(Of SocketClient.frmClient).FirstOrDefault(Function(f) f.IsHandleCreated), False)
+            FindForm(Function(f) TypeOf f Is SocketClient.AboutBox1)
+            AtStart = Ui(Function() New String() {Main.ToolStripStatusLabel3.Text, Main.ToolStripStatusLabel5.Text, Main.ToolStripStatusLabel7.Text,
+                                                  Main.ToolStripStatusLabel9.Text, Main.MaskedTextBox1.Text, Main.ComboBox2.Text, CStr(Main.软件正常启动)})
             CloseForm(Function(f) TypeOf f Is SocketClient.AboutBox1)
             StartBoxSeen = True
         End SyncLock
