@@ -26,8 +26,9 @@ Public Class 搜索设置
         Next
         接收个数 = 0
         Try
-            ' Broadcast to every host on the local segment at port 5559.
-            udp.Connect("255.255.255.255", 5559)
+            ' Broadcast to every host on the local segment at port 5559, unless the setting names
+            ' another address.
+            udp.Connect(My.Settings.搜索地址, 5559)
             SendData(0) = &H5C
             SendData(1) = &H0
             SendData(2) = &H0
