@@ -43,7 +43,7 @@ Public Class App
         Do
             Dim v As T = If(onUi, Ui(probe), probe())
             If v IsNot Nothing AndAlso Not v.Equals(False) Then Return v
-            If DateTime.Now > until Then Throw New TimeoutException("waited in vain")
+            If DateTime.Now > until Then Throw New TimeoutException("waited in vain; open: " & String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & If(f.Visible, "+", "-"))))
             Thread.Sleep(50)
         Loop
     End Function
@@ -57,8 +57,14 @@ Public Class App
     End Sub
 
     ''' <summary>Starts a handler that may open a modal dialog, without waiting for it.</summary>
-    Public Shared Sub Post(ByVal a As Action)
-        Main.BeginInvoke(a)
+    Public Shared Function Post(ByVal a As Action) As IAsyncResult
+        Return Main.BeginInvoke(a)
+    End Function
+
+    ''' <summary>Waits until a posted handler has returned and rethrows what it threw.</summary>
+    Public Shared Sub Finish(ByVal r As IAsyncResult)
+        If Not r.AsyncWaitHandle.WaitOne(15000) Then Throw New TimeoutException("the handler did not return")
+        Main.EndInvoke(r)
     End Sub
 
     Public Shared Function FindForm(ByVal match As Func(Of Form, Boolean)) As Form
@@ -70,16 +76,36 @@ Public Class App
         Ui(Sub() f.Close())
     End Sub
 
+    ''' <summary>Answers the message box a posted handler shows, waits for the handler and returns the box's text.</summary>
+    Public Shared Function Finish(ByVal r As IAsyncResult, ByVal result As DialogResult) As String
+        Finish = Answer(result)
+        Finish(r)
+    End Function
+
     ''' <summary>Waits for a message box, answers it with the given button and returns its text.</summary>
     Public Shared Function Answer(ByVal result As DialogResult) As String
         Dim box = FindForm(Function(f) f.GetType().Name = "MessageBoxForm")
         Return Ui(Function()
                       Dim text = CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
-                      Dim buttons = CType(box.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box), Button())
-                      buttons.First(Function(b) b IsNot Nothing AndAlso b.DialogResult = result).PerformClick()
+                      box.DialogResult = result
                       Return text
                   End Function)
     End Function
+
+    ''' <summary>Waits for a file dialog to show, types the path into it and presses its OK button.</summary>
+    Public Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal file As String)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+        Wait(Function() CType(field("form").GetValue(dialog), Form).Visible)
+        Ui(Sub()
+               CType(field("fileNameComboBox").GetValue(dialog), ComboBox).Text = file
+               CType(field("openSaveButton").GetValue(dialog), Button).PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>Raises a control event the way the user's action would, e.g. "OnLostFocus".</summary>
+    Public Shared Sub Raise(ByVal target As Control, ByVal method As String)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(target, {EventArgs.Empty})
+    End Sub
 End Class
 
 <CollectionDefinition("App")>

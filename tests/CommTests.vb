@@ -2,9 +2,11 @@ Imports System.IO
 
 <Collection("App")>
 Public Class CommTests
+    Shared Click As IAsyncResult
+
     Shared Function Dialog() As SocketClient.通讯配置
         App.Start()
-        App.Post(Sub() App.Main.通讯配置ToolStripMenuItem.PerformClick())
+        Click = App.Post(Sub() App.Main.通讯配置ToolStripMenuItem.PerformClick())
         Return CType(App.FindForm(Function(f) TypeOf f Is SocketClient.通讯配置), SocketClient.通讯配置)
     End Function
 
@@ -19,6 +21,7 @@ Public Class CommTests
                    d.MaskedTextBox1.Text = "127.000.000.002"
                    d.OK_Button.PerformClick()
                End Sub)
+        App.Finish(Click)
         Try
             App.Ui(Sub()
                        Assert.False(d.Visible)
@@ -45,11 +48,13 @@ Public Class CommTests
                    d.ComboBox2.Text = If(baud = "9600", "19200", "9600")
                    d.Cancel_Button.PerformClick()
                End Sub)
+        App.Finish(Click)
         App.Ui(Sub() Assert.Equal(baud, App.Main.ToolStripStatusLabel7.Text))
         d = Dialog()
         App.Ui(Sub()
                    Assert.Equal(baud, d.ComboBox2.Text)
                    d.Cancel_Button.PerformClick()
                End Sub)
+        App.Finish(Click)
     End Sub
 End Class

@@ -1,0 +1,66 @@
+Imports System.IO
+
+<Collection("App")>
+Public Class FileTests
+    <Fact>
+    Public Sub SaveThenOpen_BringsEveryControlBackAndRecordsThePath()
+        App.Start()
+        Dim file = Path.Combine(App.Dir, "saved" & DateTime.Now.Ticks & ".enetprj")
+        App.Ui(Sub()
+                   App.Main.MaskedTextBox1.Text = "192.168.005.006"
+                   App.Main.ComboBox15.Text = "MODBUS C连接"
+                   App.Main.NumericUpDown36.Value = 77
+                   App.Main.CheckBox1.Checked = True
+               End Sub)
+        Dim click = App.Post(Sub() App.Main.保存.PerformClick())
+        App.AnswerFile(App.Main.CdlgSave, file)
+        Assert.Contains(Path.GetFileName(file), App.Answer(DialogResult.OK))
+        App.Finish(click)
+        Assert.Contains("路径：" & file, IO.File.ReadAllText(Path.Combine(App.Dir, "SETUP.ini")))
+
+        App.Ui(Sub()
+                   App.Main.MaskedTextBox1.Text = "010.000.000.001"
+                   App.Main.ComboBox15.Text = "MELSOFT连接"
+                   App.Main.NumericUpDown36.Value = 50
+                   App.Main.CheckBox1.Checked = False
+               End Sub)
+        click = App.Post(Sub() App.Main.打开ToolStripMenuItem.PerformClick())
+        App.AnswerFile(App.Main.CdlgOpen, file)
+        Assert.Contains(Path.GetFileName(file), App.Answer(DialogResult.OK))
+        App.Finish(click)
+        App.Ui(Sub()
+                   Assert.Equal("192.168.005.006", App.Main.MaskedTextBox1.Text)
+                   Assert.Equal("MODBUS C连接", App.Main.ComboBox15.Text)
+                   Assert.Equal(77D, App.Main.NumericUpDown36.Value)
+                   Assert.True(App.Main.CheckBox1.Checked)
+                   Assert.EndsWith(Path.GetFileName(file), App.Main.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Reset_YesRestoresTheDefaultsAndNoKeepsTheValues()
+        App.Start()
+        App.Ui(Sub() App.Main.MaskedTextBox1.Text = "010.000.000.001")
+        App.Finish(App.Post(Sub() App.Main.参数复位ToolStripMenuItem.PerformClick()), DialogResult.No)
+        App.Ui(Sub() Assert.Equal("010.000.000.001", App.Main.MaskedTextBox1.Text))
+        App.Finish(App.Post(Sub() App.Main.参数复位ToolStripMenuItem.PerformClick()), DialogResult.Yes)
+        App.Ui(Sub()
+                   Assert.Equal("192.168.001.010", App.Main.MaskedTextBox1.Text)
+                   ' Each page's 默认 button restores that page alone.
+                   App.Main.NumericUpDown12.Value = 9
+                   App.Main.ComboBox2.Text = "MODBUS S连接"
+                   App.Main.MaskedTextBox3.Text = "255.255.000.000"
+                   App.Main.TabControl1.SelectTab(2)
+                   App.Main.Button5.PerformClick()
+                   Assert.Equal(5D, App.Main.NumericUpDown12.Value)
+                   Assert.Equal("MODBUS S连接", App.Main.ComboBox2.Text)
+                   App.Main.TabControl1.SelectTab(1)
+                   App.Main.Button6.PerformClick()
+                   Assert.Equal("MELSOFT连接", App.Main.ComboBox2.Text)
+                   Assert.Equal("255.255.000.000", App.Main.MaskedTextBox3.Text)
+                   App.Main.TabControl1.SelectTab(0)
+                   App.Main.Button4.PerformClick()
+                   Assert.Equal("255.255.255.000", App.Main.MaskedTextBox3.Text)
+               End Sub)
+    End Sub
+End Class
