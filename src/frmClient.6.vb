@@ -322,8 +322,6 @@ Partial Public Class frmClient
             ' In this branch target IP and target port are checked; outside it the non-TCP slot is
             ' claimed.
             If ComboBox4.Text = "TCP" Then
-                ' This channel's target IP text goes into PORTNUMTD before its own checks run.
-                PORTNUMTD = PORTNUMTD & MaskedTextBox5.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox5.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -401,6 +399,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox5.Text & ","
             Else
                 ' FGNet is already True when an earlier MODBUS C channel chose a non-TCP protocol.
                 ' This second one is reported, and child 0, the protocol node, is marked because
@@ -517,7 +516,6 @@ Partial Public Class frmClient
             End If
             ' The target checks match channel 1. Only the controls differ.
             If ComboBox6.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox6.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox6.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -588,6 +586,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox6.Text & ","
             Else
                 ' Channels 0 to 2 share the single non-TCP slot, so whichever of them chose it
                 ' first keeps it.
@@ -684,7 +683,6 @@ Partial Public Class frmClient
             End If
             ' Target address and port checks are the same as for the earlier TCP channels.
             If ComboBox8.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox7.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox7.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -755,6 +753,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox7.Text & ","
             Else
                 ' A second non-TCP MODBUS C channel among channels 0 to 3 is reported here.
                 If FGNet = True Then
@@ -850,7 +849,6 @@ Partial Public Class frmClient
             ' The target checks again depend on the fixed child order: target IP is child 2 and
             ' target port is child 3.
             If ComboBox10.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox8.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox8.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -921,6 +919,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox8.Text & ","
             Else
                 ' Only one non-TCP MODBUS C channel is allowed across all eight channels. This is
                 ' the same rule applied to channel 4.
@@ -1016,7 +1015,6 @@ Partial Public Class frmClient
             ' The TCP branch checks the target address and port. Otherwise the single non-TCP slot
             ' is tested.
             If ComboBox12.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox9.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox9.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -1087,6 +1085,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox9.Text & ","
             Else
                 ' If any of channels 0 to 4 already took the non-TCP slot, channel 5 is reported
                 ' here.
@@ -1182,7 +1181,6 @@ Partial Public Class frmClient
             ' The target checks follow the same order as the other channels, so the error indices
             ' 2 and 3 still point at the target IP and target port nodes.
             If ComboBox14.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox10.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox10.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -1253,6 +1251,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox10.Text & ","
             Else
                 ' The non-TCP slot may already be held by any of channels 0 to 5.
                 If FGNet = True Then
@@ -1346,7 +1345,6 @@ Partial Public Class frmClient
             End If
             ' The final TCP target checks use the same child positions as every other channel.
             If ComboBox16.Text = "TCP" Then
-                PORTNUMTD = PORTNUMTD & MaskedTextBox11.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox11.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -1417,6 +1415,7 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
+                PORTNUMTD = PORTNUMTD & MaskedTextBox11.Text & ","
             Else
                 ' After this check at most one MODBUS C channel in the whole set uses a non-TCP
                 ' protocol, unless errors were reported.

@@ -408,7 +408,7 @@ Partial Public Class frmClient
                     If SerialPort1.IsOpen Then
                         '--------------------------
                         For i = 0 To Len(下载数据) / 2 - 1
-                            stint_n = stint_n + ("&h" & Mid(下载数据, 1 + i * 2, 2) - 0)
+                            stint_n = stint_n + (("&h" & Mid(下载数据, 1 + i * 2, 2)) - 0)
                         Next
                         下载数据 = DATALEN(PCTOPLC16(Hex(Len(下载数据) / 2)), 4) & DATALEN(PCTOPLC16(Hex(stint_n)), 4) & 下载数据
                         If Len(下载数据) Mod 2 = 0 Then 下载数据 = 下载数据 & "00"
@@ -441,7 +441,7 @@ Partial Public Class frmClient
                 连接网络()
                 '-------------------------
                 For i = 0 To Len(下载数据) / 2 - 1
-                    stint_n = stint_n + ("&h" & Mid(下载数据, 1 + i * 2, 2) - 0)
+                    stint_n = stint_n + (("&h" & Mid(下载数据, 1 + i * 2, 2)) - 0)
                 Next
                 下载数据 = DATALEN(PCTOPLC16(Hex(Len(下载数据) / 2)), 4) & DATALEN(PCTOPLC16(Hex(stint_n)), 4) & 下载数据
                 If Len(下载数据) Mod 2 = 0 Then 下载数据 = 下载数据 & "00"

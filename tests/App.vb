@@ -108,6 +108,27 @@ Public Class App
     End Sub
 End Class
 
+''' <summary>
+''' After the last test the forms are disposed on their own thread, so no control is left for the
+''' finalizers to tear down once the X connection is gone (Mono then fails the whole run).
+''' </summary>
+Public Class AppFixture
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If App.Main Is Nothing Then Return
+        App.Ui(Sub()
+                   For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                       f.Dispose()
+                   Next
+                   Application.ExitThread()
+               End Sub)
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+End Class
+
 <CollectionDefinition("App")>
 Public Class AppCollection
+    Implements ICollectionFixture(Of AppFixture)
 End Class
