@@ -64,7 +64,11 @@ Public Class App
     ''' <summary>Waits until a posted handler has returned and rethrows what it threw.</summary>
     Public Shared Sub Finish(ByVal r As IAsyncResult)
         If Not r.AsyncWaitHandle.WaitOne(15000) Then Throw New TimeoutException("the handler did not return")
-        Main.EndInvoke(r)
+        Try
+            Main.EndInvoke(r)
+        Catch ex As TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
     End Sub
 
     Public Shared Function FindForm(ByVal match As Func(Of Form, Boolean)) As Form

@@ -39,4 +39,56 @@ Public Class BoardTests
         Assert.Contains("口令登录失败", Board.Login("1234"))
         Assert.Contains("口令登录成功", Board.Login("5678"))
     End Sub
+
+    <Fact>
+    Public Sub Write_WithErrorsOpensTheCheckAndSendsNothing_ACleanSetStopsAtTheIntegrityCheck()
+        App.Ui(Sub() App.Main.MaskedTextBox1.Text = "250.000.000.001")
+        Dim click = App.Post(Sub() App.Main.下载.PerformClick())
+        App.CloseForm(Function(f) TypeOf f Is SocketClient.编译参数)
+        App.Finish(click)
+        App.Ui(Sub() App.Main.MaskedTextBox1.Text = "192.168.001.010")
+        click = App.Post(Sub() App.Main.参数写入ToolStripMenuItem.PerformClick())
+        Assert.Contains("参数下载", App.Answer(DialogResult.Yes))
+        ' This build carries no integrity code, so the block's key cannot be made and the write ends here.
+        Assert.Throws(Of InvalidCastException)(Sub() App.Finish(click))
+        Assert.DoesNotContain("EE010", Board.Log())
+    End Sub
+
+    <Fact>
+    Public Sub Monitoring_ShowsEachPageAndRunsTheTimeSettingAndFaultClear()
+        Board.Login("1234")
+        Dim f = App.Main
+        App.Ui(Sub() f.ToolStripButton1.PerformClick())
+        App.Wait(Function() f.TextBox1.Text = "192.168.001.010")
+        App.Ui(Sub()
+                   Assert.Equal({"255.255.255.000", "192.168.001.001", "02.00.7F.00.00.01", "全双工", "连接中", "100BASE-TX"},
+                                {f.TextBox2.Text, f.TextBox3.Text, f.TextBox4.Text, f.TextBox7.Text, f.TextBox6.Text, f.TextBox5.Text})
+                   f.TabControl2.SelectedTab = f.连接状态
+               End Sub)
+        App.Wait(Function() f.ListView1.Items(6).SubItems(5).Text = "SNTP连接")
+        App.Ui(Sub()
+                   Assert.Equal({"5556", "TCP", "MELSOFT连接", "连接中"}, f.ListView1.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).Where(Function(t, n) n = 1 OrElse n >= 4).ToArray())
+                   Assert.Equal({"502", "MODBUS S连接"}, {f.ListView1.Items(5).SubItems(1).Text, f.ListView1.Items(5).SubItems(5).Text})
+                   Assert.Equal({"UDP", "已打开", "123"}, {f.ListView1.Items(6).SubItems(4).Text, f.ListView1.Items(6).SubItems(6).Text, f.ListView1.Items(6).SubItems(3).Text})
+                   f.TabControl2.SelectedTab = f.时间设置
+               End Sub)
+        App.Wait(Function() f.TextBox8.Text = "未执行")
+        Dim click = App.Post(Sub() f.Button1.PerformClick())
+        App.Finish(click, DialogResult.Yes)
+        Assert.Contains("执行时间设置完成", App.Answer(DialogResult.OK))
+        App.Wait(Function() f.TextBox8.Text = "成功")
+
+        App.Ui(Sub() f.TabControl2.SelectedTab = f.错误记录)
+        App.Wait(Function() f.TextBox9.Text = "有故障")
+        Assert.Equal("MODBUS客户端主板与服务器没有连接上", App.Ui(Function() f.TextBox10.Text))
+        App.Finish(App.Post(Sub() f.Button2.PerformClick()), DialogResult.Yes)
+        Assert.Contains("执行故障清除完成", App.Answer(DialogResult.OK))
+        App.Wait(Function() f.TextBox9.Text = "无故障")
+
+        App.Ui(Sub() f.ToolStripButton2.PerformClick())
+        Board.Idle()
+        Dim polls = Board.Log().Length
+        Threading.Thread.Sleep(1500)
+        Assert.Equal(polls, Board.Log().Length)
+    End Sub
 End Class

@@ -92,7 +92,7 @@ Module 主板
         Dim d As New List(Of Byte)
         d.AddRange(New Byte() {10, 1, 168, 192, 0, 255, 255, 255, 1, 1, 168, 192})   ' 192.168.1.10 / 255.255.255.0 / 192.168.1.1
         d.AddRange(New Byte() {0, 0, &H10, 3})      ' 协议: 连接 5 MODBUS S，连接 6 SNTP，其余 MELSOFT
-        d.AddRange(New Byte() {0, 0, 0, 0})         ' 全 TCP
+        d.AddRange(New Byte() {0, 0, 0, 1})         ' 连接 6 (SNTP) UDP，其余 TCP
         Dim 本地端口() As Integer = {5556, 5556, 5556, 5556, 5556, 502, 5559, 5556}
         For n As Integer = 0 To 7
             Dim 对方端口 As Integer = If(n = 6, 123, 0)
