@@ -24,6 +24,9 @@ Public Class App
             File.WriteAllText(Path.Combine(Dir, "SETUP.ini"), "路径：" & Path.Combine(Dir, "start.enetprj") & vbCrLf & "COM：1" & vbCrLf & "Baud：57600" & vbCrLf &
                               "Com Type:RS232" & vbCrLf & "Enet IP:127.000.000.001" & vbCrLf & "Enet M:IP" & vbCrLf)
             Environment.CurrentDirectory = Dir
+            ' A run sets this in SocketClient.EXE.config; Mono's settings provider reads no config
+            ' file inside the test runner's AppDomain, so the tests set it here.
+            SocketClient.My.Settings("搜索地址") = "127.0.0.1"
             Dim t As New Thread(Sub() GetType(SocketClient.frmClient).Assembly.GetType("SocketClient.Module1").GetMethod("Main", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing))
             t.IsBackground = True
             t.SetApartmentState(ApartmentState.STA)
@@ -120,6 +123,7 @@ Public Class AppFixture
     Implements IDisposable
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Board.Stop()
         If App.Main Is Nothing Then Return
         App.Ui(Sub()
                    For Each f In Application.OpenForms.Cast(Of Form).ToList()

@@ -31,6 +31,12 @@ Public Class Board
         WaitLog("ready")
     End Sub
 
+    Public Shared Sub [Stop]()
+        For Each p In {Proc, Socat}
+            If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
+        Next
+    End Sub
+
     Public Shared Function Log() As String
         SyncLock Lines
             Return String.Join(vbLf, Lines)

@@ -91,4 +91,24 @@ Public Class BoardTests
         Threading.Thread.Sleep(1500)
         Assert.Equal(polls, Board.Log().Length)
     End Sub
+
+    <Fact>
+    Public Sub Ethernet_ReachesTheBoardOnTcp5556ThenTimesOutBehindTheIntegrityCheck()
+        App.Ui(Sub() App.Main.通讯参数写入("以太网", "1", 115200, "127.000.000.001"))
+        Try
+            Assert.Contains("数据通讯超时", Board.Login("1234"))
+            Assert.Contains("tcp < EE9003412", Board.Log())
+            Assert.Contains("tcp > 06", Board.Log())
+            ' SETUP.ini's "Enet M:主机名" makes the Enet IP a host name.
+            App.Ui(Sub()
+                       App.Main.ToolStripStatusLabel8.Text = "主机名"
+                       App.Main.ToolStripStatusLabel9.Text = "localhost"
+                   End Sub)
+            Board.Start()
+            Assert.Contains("数据通讯超时", Board.Login("1234"))
+            Assert.Contains("tcp < EE9003412", Board.Log())
+        Finally
+            App.Ui(Sub() App.Main.ToolStripStatusLabel8.Text = "IP")
+        End Try
+    End Sub
 End Class
