@@ -35,6 +35,7 @@ Partial Public Class frmClient
         If Dir(MD, vbReadOnly + vbHidden + vbSystem) <> "" And MD <> "" Then
             ' File number 1 is used for the whole loop and must not already be open elsewhere.
             FileOpen(1, MD, OpenMode.Input)
+            Try
             Do Until EOF(1)
                 行标识 = LineInput(1)
                 If 行标识 <> "" Then
@@ -135,10 +136,13 @@ Partial Public Class frmClient
 
                 End If
             Loop
-            ' FileClose takes file numbers as an array, so this closes file number 1 only.
+            Finally
+            ' FileClose takes file numbers as an array, so this closes file number 1 only, also
+            ' when a bad value stops the load.
             ReDim P(0)
             P(0) = 1
             FileClose(P)
+            End Try
             索引 = InStrRev(MD, "\", Len(MD), vbBinaryCompare)
             设置文件名 = Mid(MD, 索引 + 1, Len(MD) - 索引)
 

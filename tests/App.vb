@@ -103,10 +103,10 @@ Public Class App
     Public Shared Sub AnswerFile(ByVal dialog As FileDialog, ByVal file As String)
         Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic)
         Wait(Function() CType(field("form").GetValue(dialog), Form).Visible)
-        Ui(Sub()
-               CType(field("fileNameComboBox").GetValue(dialog), ComboBox).Text = file
-               CType(field("openSaveButton").GetValue(dialog), Button).PerformClick()
-           End Sub)
+        Post(Sub()
+                 CType(field("fileNameComboBox").GetValue(dialog), ComboBox).Text = file
+                 CType(field("openSaveButton").GetValue(dialog), Button).PerformClick()
+             End Sub)
     End Sub
 
     ''' <summary>Raises a control event the way the user's action would, e.g. "OnLostFocus".</summary>

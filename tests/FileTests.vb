@@ -63,4 +63,37 @@ Public Class FileTests
                    Assert.Equal("255.255.255.000", App.Main.MaskedTextBox3.Text)
                End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Open_ABadLineStopsTheLoadThere()
+        App.Start()
+        Dim file = Path.Combine(App.Dir, "bad.enetprj")
+        IO.File.WriteAllText(file, "A0000:010.000.000.077" & vbCrLf & "A1002:70000" & vbCrLf & "A1003:010.000.000.078" & vbCrLf)
+        Dim click = App.Post(Sub() App.Main.打开.PerformClick())
+        App.AnswerFile(App.Main.CdlgOpen, file)
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() App.Finish(click))
+        App.Ui(Sub()
+                   Assert.Equal("010.000.000.077", App.Main.MaskedTextBox1.Text)
+                   Assert.NotEqual("010.000.000.078", App.Main.MaskedTextBox4.Text)
+               End Sub)
+        ' The file is closed again, so the next save works.
+        Dim saved = Path.Combine(App.Dir, "after-bad.enetprj")
+        IO.File.Delete(saved)
+        click = App.Post(Sub() App.Main.保存.PerformClick())
+        App.AnswerFile(App.Main.CdlgSave, saved)
+        App.Finish(click, DialogResult.OK)
+        Assert.Contains("A0000:010.000.000.077", IO.File.ReadAllText(saved))
+    End Sub
+
+    <Fact>
+    Public Sub Manual_WithoutThePdfSaysItWasNotFound()
+        App.Start()
+        Dim pdf = Path.Combine(App.Dir, "ENET网络通讯功能.pdf")
+        IO.File.Move(pdf, pdf & ".away")
+        Try
+            Assert.Contains("没有找到使用说明", App.Finish(App.Post(Sub() App.Main.查看手册ToolStripMenuItem.PerformClick()), DialogResult.OK))
+        Finally
+            IO.File.Move(pdf & ".away", pdf)
+        End Try
+    End Sub
 End Class
