@@ -1538,6 +1538,7 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(1).Nodes.Item(TF).SelectedImageIndex = 3
             Next TF
         End If
+        编译参数.TreeView1.EndUpdate()
         ' When B = 1 and TG is still False, the dialog is not shown and 参数生成下载 runs directly. Any
         ' value of B other than 1 only shows the results, whatever TG is.
         If B = 1 Then        '*******************************************************************  写参数时发生错误则停止写
