@@ -40,9 +40,9 @@ Public Class App
         End SyncLock
     End Sub
 
-    ''' <summary>Waits up to 15 s for a value that is not Nothing.</summary>
-    Public Shared Function Wait(Of T)(ByVal probe As Func(Of T), Optional ByVal onUi As Boolean = True) As T
-        Dim until = DateTime.Now.AddSeconds(15)
+    ''' <summary>Waits up to 15 s (or the given time) for a value that is not Nothing.</summary>
+    Public Shared Function Wait(Of T)(ByVal probe As Func(Of T), Optional ByVal onUi As Boolean = True, Optional ByVal seconds As Integer = 15) As T
+        Dim until = DateTime.Now.AddSeconds(seconds)
         Do
             Dim v As T = If(onUi, Ui(probe), probe())
             If v IsNot Nothing AndAlso Not v.Equals(False) Then Return v

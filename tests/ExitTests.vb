@@ -28,7 +28,7 @@ Public Class ExitTests
             For Each file In Directory.GetFiles(App.Dir, "SocketClient.EXE").Concat(Directory.GetFiles(App.Dir, "System.*.dll"))
                 IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)), True)
             Next
-            Dim info = New ProcessStartInfo("unshare", "-n sh -c ""ip link set lo up && exec mono SocketClient.EXE""") With {.WorkingDirectory = folder, .UseShellExecute = False}
+            Dim info = New ProcessStartInfo("unshare", "-n sh -c ""ip link set lo up && exec mono SocketClient.EXE > child.log 2>&1""") With {.WorkingDirectory = folder, .UseShellExecute = False}
             env(info)
             child = Process.Start(info)
             Dim xdo = Function(args As String)
@@ -40,7 +40,11 @@ Public Class ExitTests
                           Thread.Sleep(700)
                           Return out.Trim()
                       End Function
-            Dim menu = App.Wait(Function() xdo("search --name MenuStrip1").Split(CChar(vbLf)).FirstOrDefault(Function(w) w <> ""), False)
+            Dim menu = App.Wait(Function()
+                                    If child.HasExited Then Return File.ReadAllText(Path.Combine(folder, "child.log"))
+                                    Return xdo("search --name MenuStrip1").Split(CChar(vbLf)).FirstOrDefault(Function(w) w <> "")
+                                End Function, False, 60)
+            Assert.False(child.HasExited, menu)
             Thread.Sleep(1000)
             xdo("key Return")
             Dim quit = Sub(answer As String)
