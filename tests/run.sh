@@ -5,4 +5,4 @@ set -e
 cd "$(dirname "$0")/.."
 dotnet build -v q -nologo stubs/Board/Board.vbproj
 dotnet build -v q -nologo tests/Tests.vbproj
-exec unshare -n bash -c 'ip link set lo up && cd tests/bin/Debug/net48 && MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x800x24" mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"' bash "$@"
+exec unshare -n bash -c 'ip link set lo up && cd tests/bin/Debug/net48 && MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x800x24" mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"' bash "$@"
