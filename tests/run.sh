@@ -1,8 +1,17 @@
 #!/bin/bash
 # Builds the program, the board stand-in and the tests, then runs the tests on loopback only
-# (unshare -n) under Xvfb. Usage: bash tests/run.sh [xunit.console options]
+# (unshare -n) on their own Xvfb display. Usage: bash tests/run.sh [xunit.console options]
 set -e
 cd "$(dirname "$0")/.."
 dotnet build -v q -nologo stubs/Board/Board.vbproj
 dotnet build -v q -nologo tests/Tests.vbproj
-exec unshare -n bash -c 'ip link set lo up && cd tests/bin/Debug/net48 && MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x800x24" mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"' bash "$@"
+exec unshare -n bash -c '
+ip link set lo up
+Xvfb :91 -screen 0 1280x800x24 -nolisten tcp 2>/dev/null & x=$!
+export DISPLAY=:91
+for i in $(seq 100); do xdotool getmouselocation >/dev/null 2>&1 && break; sleep 0.1; done
+cd tests/bin/Debug/net48
+MONO_IOMAP=all mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" Tests.dll -noshadow -parallel none "$@"
+rc=$?
+kill $x; wait $x
+exit $rc' bash "$@"
