@@ -86,9 +86,18 @@ Public Class FileTests
     End Sub
 
     <Fact>
-    Public Sub Manual_WithoutThePdfSaysItWasNotFound()
+    Public Sub Manual_HandsThePdfToTheOpenerOrSaysItWasNotFound()
         App.Start()
         Dim pdf = Path.Combine(App.Dir, "ENET网络通讯功能.pdf")
+        Dim record = Path.Combine(App.Dir, "opened.txt")
+        Dim opener = Path.Combine(App.Dir, "xdg-open")
+        IO.File.Delete(record)
+        IO.File.WriteAllText(opener, "#!/bin/sh" & vbLf & "printf %s ""$1"" > """ & record & ".tmp"" && mv """ & record & ".tmp"" """ & record & """" & vbLf)
+        Process.Start("chmod", "+x """ & opener & """").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", App.Dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        App.Finish(App.Post(Sub() App.Main.查看手册ToolStripMenuItem.PerformClick()))
+        Assert.Equal(pdf, App.Wait(Function() If(IO.File.Exists(record), IO.File.ReadAllText(record), Nothing), False))
+
         IO.File.Move(pdf, pdf & ".away")
         Try
             Assert.Contains("没有找到使用说明", App.Finish(App.Post(Sub() App.Main.查看手册ToolStripMenuItem.PerformClick()), DialogResult.OK))
