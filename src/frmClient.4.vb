@@ -90,7 +90,7 @@ Partial Public Class frmClient
         ComboBox5.Text = "MELSOFT连接"
         ComboBox7.Text = "MELSOFT连接"
         ComboBox9.Text = "MELSOFT连接"
-        ComboBox11.Text = "MODBUS S"
+        ComboBox11.Text = "MODBUS S连接"
         ComboBox13.Text = "SNTP连接"
         ComboBox15.Text = "MELSOFT连接"
 
@@ -293,8 +293,13 @@ Partial Public Class frmClient
         Try
             While (True)
                 ' Receive blocks this thread until data arrives. Closing the socket or aborting
-                ' the thread makes it throw, which ends the loop through the empty Catch.
+                ' the thread makes it throw, which ends the loop through the empty Catch. When the
+                ' board closes the connection, Receive returns 0 and the loop ends here.
                 Dim len As Integer = cliSocket.Receive(result)
+                If len = 0 Then
+                    IsConnected = False
+                    Exit While
+                End If
                 Dim i As Int16
                 ' Each byte is appended to Indata as hex text of width 2.
                 For i = 0 To len - 1

@@ -58,8 +58,8 @@ Public Class Board
         Return PasswordDialog(Sub() App.Main.口令ToolStripMenuItem.PerformClick(), password, "", "")
     End Function
 
-    ''' <summary>Opens the password dialog with a menu or button, fills it, presses OK and returns the answer shown.</summary>
-    Public Shared Function PasswordDialog(ByVal open As Action, ByVal old As String, ByVal [new] As String, ByVal again As String) As String
+    ''' <summary>Opens the password dialog with a menu or button, fills it, presses OK and returns the answer shown (after whileShown).</summary>
+    Public Shared Function PasswordDialog(ByVal open As Action, ByVal old As String, ByVal [new] As String, ByVal again As String, Optional ByVal whileShown As Action = Nothing) As String
         Dim click = App.Post(open)
         Dim d = CType(App.FindForm(Function(f) TypeOf f Is SocketClient.密码输入), SocketClient.密码输入)
         App.Ui(Sub()
@@ -69,6 +69,8 @@ Public Class Board
                    d.OK_Button.PerformClick()
                End Sub)
         App.Finish(click)
+        App.FindForm(Function(f) f.GetType().Name = "MessageBoxForm")
+        If whileShown IsNot Nothing Then whileShown()
         Dim text = App.Answer(DialogResult.OK)
         Idle()
         Return text

@@ -95,10 +95,15 @@ Public Class BoardTests
     <Fact>
     Public Sub Ethernet_ReachesTheBoardOnTcp5556ThenTimesOutBehindTheIntegrityCheck()
         App.Ui(Sub() App.Main.通讯参数写入("以太网", "1", 115200, "127.000.000.001"))
+        Dim receiver = GetType(SocketClient.frmClient).GetField("myThread", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Try
-            Assert.Contains("数据通讯超时", Board.Login("1234"))
-            Assert.Contains("tcp < EE9003412", Board.Log())
-            Assert.Contains("tcp > 06", Board.Log())
+            ' The board closing the connection ends the program's receiving thread.
+            Assert.Contains("数据通讯超时", Board.PasswordDialog(Sub() App.Main.口令ToolStripMenuItem.PerformClick(), "1234", "", "",
+                                                           Sub()
+                                                               Assert.Contains("tcp < EE9003412" & vbLf & "tcp > 06", Board.Log())
+                                                               Board.Start()
+                                                               App.Wait(Function() Not CType(receiver.GetValue(App.Main), Threading.Thread).IsAlive, False, 5)
+                                                           End Sub))
             ' SETUP.ini's "Enet M:主机名" makes the Enet IP a host name.
             App.Ui(Sub()
                        App.Main.ToolStripStatusLabel8.Text = "主机名"

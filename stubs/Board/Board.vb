@@ -223,7 +223,7 @@ Module 主板
         Return 完成
     End Function
 
-    ' 拆帧: 串口上 05 答 06，02 开始一帧；网络上第一个字节 (程序写 82) 开始一帧。文本到 03，再两个校验字符。
+    ' 拆帧: 串口上 05 答 06，02 开始一帧；网络上帧头字节 52 开始一帧 (别的字节不开始)。文本到 03，再两个校验字符。
     Class 拆帧
         ReadOnly 名称 As String
         Dim 状态 As Integer = 0       ' 0 等帧头，1 文本，2 和 3 两个校验字符
@@ -243,7 +243,7 @@ Module 主板
                         输出("serial < ENQ")
                         Return 发(完成)
                     End If
-                    If 名称 <> "serial" OrElse b = 2 Then
+                    If b = If(名称 = "serial", 2, &H52) Then
                         文本.Clear()
                         状态 = 1
                     End If
