@@ -97,7 +97,7 @@ Public Class 搜索设置
             udp.Close()
             Timer1.Enabled = True
         Catch ex As Exception
-            Stop
+            MessageBox.Show(ex.Message)
             Button1.Enabled = True
             ListView1.Enabled = True
         End Try
@@ -131,22 +131,21 @@ Public Class 搜索设置
     Private Sub Sp_Receiving(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Once all sixteen rows are used, further datagrams are dropped.
         If 接收个数 < ListView1.Items.Count Then
-            ' Only 155-byte datagrams fill a row, but every datagram takes a row and is counted.
+            ' Only 155-byte datagrams fill a row and are counted.
             If 接收数据长度 = 155 Then '收到应答数据
                 ' Address bytes are stored in reverse: byte 44 becomes the first octet, byte 41
                 ' the last.
                 ListView1.Items(接收个数).SubItems(2).Text = (frmClient.DATALEN(CStr(bytes(44)), 3) & "." & frmClient.DATALEN(CStr(bytes(43)), 3) & "." & frmClient.DATALEN(CStr(bytes(42)), 3) & "." & frmClient.DATALEN(CStr(bytes(41)), 3))
                 ' The CPU type is the nine characters in bytes 55 to 63.
                 ListView1.Items(接收个数).SubItems(1).Text = Chr(bytes(55)) & Chr(bytes(56)) & Chr(bytes(57)) & Chr(bytes(58)) & Chr(bytes(59)) & Chr(bytes(60)) & Chr(bytes(61)) & Chr(bytes(62)) & Chr(bytes(63))
+                接收个数 += 1
             End If
-            接收个数 += 1
         End If
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Button1.Enabled = True
         Timer1.Enabled = False
         ListView1.Enabled = True
-        ' The count includes datagrams that were not 155 bytes long.
         MsgBox("搜索完毕，共找到" & 接收个数 & "个PLC", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "搜索完成")
     End Sub
 
@@ -192,8 +191,8 @@ Public Class 搜索设置
         For i = 0 To ListView1.SelectedItems.Count - 1
             item = CByte(ListView1.SelectedItems(i).Index.ToString)
         Next
-        ' Rows without an address leave the window open.
-        If ListView1.Items(item).SubItems(2).Text <> "" Then
+        ' Rows without an address, and a double click with no row selected, leave the window open.
+        If item <> 255 AndAlso ListView1.Items(item).SubItems(2).Text <> "" Then
             If item <> 255 Then
                 通讯配置.MaskedTextBox1.Text = ListView1.Items(item).SubItems(2).Text
             End If

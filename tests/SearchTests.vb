@@ -8,7 +8,19 @@ Public Class SearchTests
         App.Ui(Sub() d.MaskedTextBox1.Text = "010.000.000.001")
         Dim open = App.Post(Sub() d.Button1.PerformClick())
         Dim s = CType(App.FindForm(Function(f) TypeOf f Is SocketClient.搜索设置), SocketClient.搜索设置)
-        App.Ui(Sub() s.Button1.PerformClick())
+        ' A request that cannot be sent (no broadcast inside unshare -n) is reported; a double
+        ' click on no row leaves the window open.
+        SocketClient.My.Settings("搜索地址") = "255.255.255.255"
+        Try
+            Assert.NotEqual("", App.Finish(App.Post(Sub() s.Button1.PerformClick()), DialogResult.OK))
+        Finally
+            SocketClient.My.Settings("搜索地址") = "127.0.0.1"
+        End Try
+        App.Ui(Sub()
+                   App.Raise(s.ListView1, "OnDoubleClick")
+                   Assert.True(s.Visible)
+                   s.Button1.PerformClick()
+               End Sub)
         Assert.Contains("共找到1个PLC", App.Answer(DialogResult.OK))
         App.Ui(Sub()
                    Assert.Equal({"FX3U-ENET", "127.000.000.001"}, {s.ListView1.Items(0).SubItems(1).Text, s.ListView1.Items(0).SubItems(2).Text})
