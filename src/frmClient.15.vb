@@ -389,8 +389,8 @@ Module Module1
         '侦听端口
         Dim myEP As IPEndPoint
 
-        ' Loops until Bind succeeds. Any exception, such as no address or the port in use, is
-        ' swallowed and the attempt repeats at once with no delay.
+        ' Binds once. Any exception, such as no address or the port in use, ends the attempt, and
+        ' the program then runs without the listener.
         Dim Connected As Boolean = False
         While Not Connected
             Try
@@ -404,6 +404,7 @@ Module Module1
                 listener.Bind(myEP)
                 Connected = True
             Catch ex As Exception
+                Exit Sub
             End Try
         End While
 

@@ -13,7 +13,8 @@ Public Class ExitTests
 
     ''' <summary>
     ''' Yes ends the whole process, so a second copy of the program runs on its own X display and
-    ''' network namespace, and is driven with the keyboard and mouse through xdotool.
+    ''' network namespace, and is driven with the keyboard and mouse through xdotool. There socat
+    ''' holds the listener's UDP port 5001 first, so the program starts without its listener.
     ''' </summary>
     <Fact>
     Public Sub Exit_YesEndsTheProgram()
@@ -28,7 +29,7 @@ Public Class ExitTests
             For Each file In Directory.GetFiles(App.Dir, "SocketClient.EXE").Concat(Directory.GetFiles(App.Dir, "System.*.dll"))
                 IO.File.Copy(file, Path.Combine(folder, Path.GetFileName(file)), True)
             Next
-            Dim info = New ProcessStartInfo("unshare", "-n sh -c ""ip link set lo up && exec mono SocketClient.EXE > child.log 2>&1""") With {.WorkingDirectory = folder, .UseShellExecute = False}
+            Dim info = New ProcessStartInfo("unshare", "-n sh -c ""ip link set lo up && (timeout 120 socat -u UDP-RECV:5001,bind=127.0.0.1 /dev/null &) && sleep 1 && exec mono SocketClient.EXE > child.log 2>&1""") With {.WorkingDirectory = folder, .UseShellExecute = False}
             env(info)
             child = Process.Start(info)
             Dim xdo = Function(args As String)
