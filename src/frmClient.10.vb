@@ -285,6 +285,9 @@ Partial Public Class frmClient
                 If Len(S_REG) = 2 Then
                     S_REG = "0" & S_REG & "."
                 End If
+                If Len(S_REG) = 3 Then
+                    S_REG = S_REG & "."
+                End If
             Else
                 If Len(S_REG) = 0 Then
                     S_REG = "000"
@@ -319,6 +322,9 @@ Partial Public Class frmClient
                 End If
                 If Len(S_REG) = 2 Then
                     S_REG = "0" & S_REG & "."
+                End If
+                If Len(S_REG) = 3 Then
+                    S_REG = S_REG & "."
                 End If
             Else
                 If Len(S_REG) = 0 Then
@@ -355,6 +361,9 @@ Partial Public Class frmClient
                 If Len(S_REG) = 2 Then
                     S_REG = "0" & S_REG & "."
                 End If
+                If Len(S_REG) = 3 Then
+                    S_REG = S_REG & "."
+                End If
             Else
                 If Len(S_REG) = 0 Then
                     S_REG = "000"
@@ -389,6 +398,9 @@ Partial Public Class frmClient
                 End If
                 If Len(S_REG) = 2 Then
                     S_REG = "0" & S_REG & "."
+                End If
+                If Len(S_REG) = 3 Then
+                    S_REG = S_REG & "."
                 End If
             Else
                 If Len(S_REG) = 0 Then

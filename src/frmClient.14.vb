@@ -235,16 +235,14 @@ Partial Public Class frmClient
                     End If
                 Else
                     If IsConnected Then
-                        If IsConnected Then
-                            Timer3.Enabled = True
-                            RET = cliSocket.Send(outdata)
-                        Else
-                            MsgBox("以太网的端口连接失败，请重试！", vbExclamation + vbOKOnly, "错误")
-                            接收类型 = ""
-                            Timer3.Enabled = False
-                            ToolStripProgressBar1.Value = 0
-                            Timer2.Enabled = True
-                        End If
+                        Timer3.Enabled = True
+                        RET = cliSocket.Send(outdata)
+                    Else
+                        MsgBox("以太网的端口连接失败，请重试！", vbExclamation + vbOKOnly, "错误")
+                        接收类型 = ""
+                        Timer3.Enabled = False
+                        ToolStripProgressBar1.Value = 0
+                        Timer2.Enabled = True
                     End If
                 End If
 

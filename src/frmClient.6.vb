@@ -79,7 +79,7 @@ Partial Public Class frmClient
         ' The IP node is the first child of the address group, so the error branch marks child 0
         ' together with the group itself. The first octet may not exceed 223, and a blank octet
         ' read as 256 always fails.
-        If TD(0) > 223 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 254 Or TD(3) <= 1 Then
+        If TD(0) > 223 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 254 Or TD(3) < 1 Then
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("IP地址：" & MaskedTextBox1.Text & "-范围出错(000.000.000.001~223.255.255.254)")
             ' The ImageIndex value 3 is the image this routine puts on every node that reports an
             ' error, and on each group that contains one.
@@ -436,8 +436,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     ' With a non-TCP protocol the repeat is accepted and appended again, so RDNUM
                     ' can contain the same number twice.
@@ -620,8 +620,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown6.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown6.Value)
@@ -785,8 +785,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown7.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown7.Value)
@@ -951,8 +951,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown8.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown8.Value)
@@ -1118,8 +1118,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown9.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown9.Value)
@@ -1283,8 +1283,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown10.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown10.Value)
@@ -1448,8 +1448,8 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).SelectedImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).ImageIndex = 3
-                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
+                    编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
                     RDNUM = RDNUM & NumericUpDown11.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown11.Value)

@@ -144,11 +144,11 @@ Partial Public Class frmClient
         Do
             TX1 = Replace(Mid(MaskedTextBox4.Text, j * 4 + 1, 3), " ", "")
             If j <> 3 Then
-                ' A dot is appended only to padded slots 0 to 2. A slot that already holds three
-                ' digits is kept as it is.
+                ' Slots 0 to 2 are padded to three digits, and each takes its dot.
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 ' The last slot takes no trailing dot, so the result has the same 15-character
                 ' layout as the defaults in Button4_Click.
@@ -174,6 +174,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -197,6 +198,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -220,6 +222,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -243,6 +246,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -266,6 +270,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -289,6 +294,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
@@ -312,6 +318,7 @@ Partial Public Class frmClient
                 If Len(TX1) = 0 Then TX1 = "000."
                 If Len(TX1) = 1 Then TX1 = "00" & TX1 & "."
                 If Len(TX1) = 2 Then TX1 = "0" & TX1 & "."
+                If Len(TX1) = 3 Then TX1 = TX1 & "."
             Else
                 If Len(TX1) = 0 Then TX1 = "000"
                 If Len(TX1) = 1 Then TX1 = "00" & TX1
