@@ -8,6 +8,8 @@ Public Class CheckTests
         Dim click = App.Post(Sub() App.Main.编译.PerformClick())
         Dim d = CType(App.FindForm(Function(f) TypeOf f Is SocketClient.编译参数), SocketClient.编译参数)
         Dim errors = App.Ui(Function()
+                                ' The tree's update has ended, so it paints.
+                                Assert.Equal(0, GetType(TreeView).GetField("update_stack", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d.TreeView1))
                                 Dim summary = d.TreeView1.Nodes(1)
                                 Dim lines = summary.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text & "|" & n.ImageIndex).ToList()
                                 lines.Insert(0, summary.Text)
