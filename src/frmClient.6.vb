@@ -4,10 +4,10 @@ Partial Public Class frmClient
     ''' <summary>
     ''' Rebuilds the check tree on the 编译参数 dialog from the form's Ethernet settings. The checks run
     ''' in this order: own address, eight channels, SNTP. Every failed rule is marked in the tree
-    ''' and listed in an error summary. The tree and all lists are rebuilt on each call. B = 1 means
+    ''' and listed in an error summary. The tree and all lists are rebuilt on each call. 编译后下载 = 1 means
     ''' a write: parameters are generated and downloaded only when no rule failed.
     ''' </summary>
-    Private Sub 编译参数子程序(ByVal B As Byte)
+    Private Sub 编译参数子程序(ByVal 编译后下载 As Byte)
         ' TC0 is not assigned before its first use, so the Integer default of 0 makes the address
         ' group child 0 of the check root. The protocol group then becomes child 1 and the SNTP
         ' group child 2 as TC0 is raised. All error-icon lines reach their group only through TC0,
@@ -16,37 +16,37 @@ Partial Public Class frmClient
         Dim TD(), TDDP() As Short
         Dim TE As String
         Dim TF, I As Byte
-        Dim TG As Boolean
+        Dim 有错误 As Boolean
         ' There is room for 101 messages. This routine adds at most 37: 4 from the address group
         ' (the segment and identical-address messages exclude each other), 4 for each of the 8
         ' channels when set to TCP client (local port, target IP, target port, station), and 1
         ' from SNTP. A non-TCP client channel adds at most 2, and a server channel at most 1. So
         ' the index stays well inside the array and inside the Byte range of I.
-        Dim NEWTX(0 To 100) As String
-        ' FGNet records that one MODBUS C channel has already taken the single non-TCP protocol
+        Dim 错误信息(0 To 100) As String
+        ' 已选UDP records that one MODBUS C channel has already taken the single non-TCP protocol
         ' slot. Server channels never touch it.
-        Dim FGNet As Boolean
+        Dim 已选UDP As Boolean
         ' PORTNUM collects the local ports of MODBUS C channels as DATALEN hex text, each followed
-        ' by a comma. PORTNUMTD collects the raw target IP texts of TCP client channels, each
+        ' by a comma. 对象IP列表 collects the raw target IP texts of TCP client channels, each
         ' followed by a comma.
-        Dim PORTNUM, PORTNUMTD As String
-        ' RDNUM collects station numbers of MODBUS C channels as decimal text, each followed by a
+        Dim PORTNUM, 对象IP列表 As String
+        ' 站号列表 collects station numbers of MODBUS C channels as decimal text, each followed by a
         ' comma. TDPORTNUM collects accepted target ports as DATALEN hex text, each followed by a
         ' comma. All four lists start empty on every call, so results never carry over between
         ' checks.
-        Dim RDNUM, TDPORTNUM As String
+        Dim 站号列表, TDPORTNUM As String
         PORTNUM = ""
-        PORTNUMTD = ""
-        ' TG becomes True on every error path and is never reset in this routine. A single failure
+        对象IP列表 = ""
+        ' 有错误 becomes True on every error path and is never reset in this routine. A single failure
         ' anywhere therefore decides the outcome at the end.
-        TG = False
+        有错误 = False
         I = 0
         ' Index 0 is the leftmost octet in both arrays.
         ReDim TD(0 To 3)
         ReDim TDDP(0 To 3)
-        RDNUM = ""
+        站号列表 = ""
         TDPORTNUM = ""
-        FGNet = False
+        已选UDP = False
         编译参数.TreeView1.Nodes.Clear()
         编译参数.TreeView1.BeginUpdate()
         编译参数.TreeView1.ImageIndex = 2
@@ -58,9 +58,9 @@ Partial Public Class frmClient
         编译参数.TreeView1.SelectedImageIndex = 21
         ' Octets are read by fixed position from the masked text. Mid is 1-based, and with TF from
         ' 0 to 3 the start positions are 1, 5, 9 and 13, which skips the dots at 4, 8 and 12. Each
-        ' read takes three characters, and spaces inside them are dropped. For example, "192.168.
-        ' 1. 20" yields 192, 168, 1 and 20. TD feeds the range test below. TDDP keeps a copy of
-        ' the own IP for the later gateway comparisons.
+        ' read takes three characters, and spaces inside them are dropped. For example,
+        ' "192.168.  1. 20" yields 192, 168, 1 and 20. TD feeds the range test below. TDDP keeps a
+        ' copy of the own IP for the later gateway comparisons.
         For TF = 0 To 3
             TE = Replace(Mid(MaskedTextBox1.Text, TF * 4 + 1, 3), " ", "")
             If TE <> "" Then
@@ -83,8 +83,8 @@ Partial Public Class frmClient
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("IP地址：" & MaskedTextBox1.Text & "-范围出错(000.000.000.001~223.255.255.254)")
             ' The ImageIndex value 3 is the image this routine puts on every node that reports an
             ' error, and on each group that contains one.
-            TG = True
-            NEWTX(I) = "网口地址参数-IP地址范围不在000.000.000.001~223.255.255.254"
+            有错误 = True
+            错误信息(I) = "网口地址参数-IP地址范围不在000.000.000.001~223.255.255.254"
             I = I + 1
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -108,8 +108,8 @@ Partial Public Class frmClient
         Next TF
         If TD(0) < 192 Or TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 252 Then
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("子网掩码类型：" & MaskedTextBox3.Text & "-范围出错(192.000.000.000～255.255.255.252)")
-            TG = True
-            NEWTX(I) = "网口地址参数-子网掩码类型范围不在192.000.000.000～255.255.255.252"
+            有错误 = True
+            错误信息(I) = "网口地址参数-子网掩码类型范围不在192.000.000.000～255.255.255.252"
             I = I + 1
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -131,8 +131,8 @@ Partial Public Class frmClient
         ' blank. The gateway node is child 2, after the IP and mask nodes.
         If TD(0) > 223 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 254 Or TD(3) < 1 Then
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("默认路由器IP地址：" & MaskedTextBox2.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-            TG = True
-            NEWTX(I) = "网口地址参数-路由器IP地址范围不在000.000.000.001~223.255.255.254"
+            有错误 = True
+            错误信息(I) = "网口地址参数-路由器IP地址范围不在000.000.000.001~223.255.255.254"
             I = I + 1
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -142,8 +142,8 @@ Partial Public Class frmClient
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("默认路由器IP地址：" & MaskedTextBox2.Text)
         End If
         If (TD(0) <> TDDP(0) Or TD(1) <> TDDP(1) Or TD(2) <> TDDP(2)) Then
-            TG = True
-            NEWTX(I) = "网口地址参数-IP地址与默认路由器IP地址不在同一网段内"
+            有错误 = True
+            错误信息(I) = "网口地址参数-IP地址与默认路由器IP地址不在同一网段内"
             I = I + 1
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -153,8 +153,8 @@ Partial Public Class frmClient
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(2).SelectedImageIndex = 3
         End If
         If (TD(0) = TDDP(0) And TD(1) = TDDP(1) And TD(2) = TDDP(2) And TD(3) = TDDP(3)) Then
-            TG = True
-            NEWTX(I) = "网口地址参数-IP地址与默认路由器IP地址不能相同"
+            有错误 = True
+            错误信息(I) = "网口地址参数-IP地址与默认路由器IP地址不能相同"
             I = I + 1
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -167,16 +167,16 @@ Partial Public Class frmClient
         ' the check root.
         TC0 = TC0 + 1        '*************************协议选择**************************************
         ' TC1 numbers the channels inside the protocol group. Every channel block, active or not,
-        ' adds exactly one header node, so channel n is always child n. Each block must therefore
-        ' raise TC1 once before adding its header.
+        ' adds exactly one header node, so channel n is always child n. Each block after channel 0
+        ' must therefore raise TC1 once before adding its header.
         TC1 = 0
         编译参数.TreeView1.Nodes.Item(0).Nodes.Add("协议选择")
         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("以太网通道0打开功能：" & ComboBox2.Text)
         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("协议：" & ComboBox1.Text)
         ' Under each channel header the children are added in this order: protocol (0), local port
         ' (1), then for TCP the target IP (2) and target port (3), then station number and
-        ' timeout. The error lines find nodes by these positions through Item(1), Item(2) and
-        ' Item(3). Adding a node earlier in the block would therefore shift every index marked
+        ' timeout. The error lines find nodes by these positions through Item(0) to
+        ' Item(4). Adding a node earlier in the block would therefore shift every index marked
         ' below it. Only the exact texts "MODBUS C连接" and "MODBUS S连接" trigger checks. Any other
         ' function text leaves the channel with its header and protocol node only.
         If ComboBox2.Text = "MODBUS C连接" Then
@@ -188,8 +188,8 @@ Partial Public Class frmClient
                 PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown13.Value), 4) & ","
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown13.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道0本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道0本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -199,11 +199,11 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(1).SelectedImageIndex = 3
             End If
             ' Only the exact text "TCP" takes this branch. Any other protocol text counts as the
-            ' one non-TCP channel tracked by FGNet.
+            ' one non-TCP channel tracked by 已选UDP.
             If ComboBox1.Text = "TCP" Then
                 ' The target IP text is stored as typed, including its mask spaces, followed by a
                 ' comma.
-                PORTNUMTD = PORTNUMTD & MaskedTextBox4.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox4.Text & ","
                 For TF = 0 To 3
                     TE = Replace(Mid(MaskedTextBox4.Text, TF * 4 + 1, 3), " ", "")
                     If TE <> "" Then
@@ -219,8 +219,8 @@ Partial Public Class frmClient
                 ' added.
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox4.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道0对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道0对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -238,8 +238,8 @@ Partial Public Class frmClient
                     TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown21.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown21.Value & "-范围出错（1~~65534）")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道0对象端口号范围出错：1~~65534"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道0对象端口号范围出错：1~~65534"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -252,13 +252,13 @@ Partial Public Class frmClient
                 ' Channel 0 is the first to claim the non-TCP slot, so this assignment can never
                 ' produce an error. A later MODBUS C channel that also picks a non-TCP protocol
                 ' will produce one.
-                FGNet = True
+                已选UDP = True
             End If
-            ' Channel 0's station number goes in without a duplicate test because RDNUM is still
+            ' Channel 0's station number goes in without a duplicate test because 站号列表 is still
             ' empty. Each entry ends in a comma so later channels can search for "value," in the
             ' list. The timeout node shown next is the control value times 10, so 50 appears as
             ' 500ms.
-            RDNUM = RDNUM & NumericUpDown4.Value & ","
+            站号列表 = 站号列表 & NumericUpDown4.Value & ","
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown4.Value)
             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("通讯超时：" & NumericUpDown29.Value * 10 & "ms")
         ElseIf ComboBox2.Text = "MODBUS S连接" Then
@@ -268,8 +268,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown13.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown13.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道0本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道0本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -297,8 +297,8 @@ Partial Public Class frmClient
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown14.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown14.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道1本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道1本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -309,8 +309,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown14.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道1本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道1本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -336,8 +336,8 @@ Partial Public Class frmClient
                 ' child 2 of this channel.
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox5.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道1对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道1对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -348,14 +348,14 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox5.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox5.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox5.Text) <> 0 Then
                     ' TDPORTNUM holds target ports accepted by earlier channels. Finding this port
                     ' there produces the "IP地址与端口不能都相同" node, and the port is not appended a
                     ' second time.
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown22.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown22.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道1对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道1对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -371,8 +371,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown22.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown22.Value & "-范围出错（0~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道1对象端口号范围出错：0~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道1对象端口号范围出错：0~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -388,8 +388,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown22.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown22.Value & "-范围出错（0~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道1对象端口号范围出错：0~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道1对象端口号范围出错：0~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -399,14 +399,14 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox5.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox5.Text & ","
             Else
-                ' FGNet is already True when an earlier MODBUS C channel chose a non-TCP protocol.
+                ' 已选UDP is already True when an earlier MODBUS C channel chose a non-TCP protocol.
                 ' This second one is reported, and child 0, the protocol node, is marked because
                 ' the protocol is the setting at fault.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道1协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道1协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -417,20 +417,20 @@ Partial Public Class frmClient
                 Else
                     ' This is the first non-TCP MODBUS C channel, so it takes the slot without
                     ' error.
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' The search is for the station number followed by a comma. A number not yet listed is
             ' appended and shown as normal.
-            If (InStr(1, RDNUM, NumericUpDown5.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown5.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown5.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown5.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown5.Value)
             Else
                 ' A repeated station number is an error only when this channel uses TCP.
                 If ComboBox4.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown5.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道1站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道1站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -439,9 +439,9 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    ' With a non-TCP protocol the repeat is accepted and appended again, so RDNUM
+                    ' With a non-TCP protocol the repeat is accepted and appended again, so 站号列表
                     ' can contain the same number twice.
-                    RDNUM = RDNUM & NumericUpDown5.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown5.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown5.Value)
                 End If
             End If
@@ -453,8 +453,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown14.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown14.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道1本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道1本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -480,8 +480,8 @@ Partial Public Class frmClient
                         PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown15.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown15.Value & "-端口号重复")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道2本站端口号重复（MODBUS C连接端口不能重复）"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道2本站端口号重复（MODBUS C连接端口不能重复）"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -492,8 +492,8 @@ Partial Public Class frmClient
                     End If
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown15.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道2本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道2本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -504,8 +504,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown15.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道2本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道2本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -528,8 +528,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox6.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道2对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道2对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -540,11 +540,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox6.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox6.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox6.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown23.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown23.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道2对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道2对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -558,8 +558,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown23.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown23.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道2对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道2对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -575,8 +575,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown23.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown23.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道2对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道2对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -586,13 +586,13 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox6.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox6.Text & ","
             Else
                 ' Channels 0 to 2 share the single non-TCP slot, so whichever of them chose it
                 ' first keeps it.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道2协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道2协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -601,20 +601,20 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' Every earlier MODBUS C channel, TCP or not, has appended its station number, so the
             ' repeat test covers all of them.
-            If (InStr(1, RDNUM, NumericUpDown6.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown6.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown6.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown6.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown6.Value)
             Else
                 ' As before, only a TCP channel turns a repeated station number into an error.
                 If ComboBox6.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown6.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道2站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道2站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -623,7 +623,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown6.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown6.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown6.Value)
                 End If
             End If
@@ -634,8 +634,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown15.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown15.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道2本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道2本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -659,8 +659,8 @@ Partial Public Class frmClient
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown16.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown16.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道3本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道3本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -671,8 +671,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown16.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道3本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道3本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -695,8 +695,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox7.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道3对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道3对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -707,11 +707,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox7.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox7.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox7.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown24.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown24.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道3对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道3对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -725,8 +725,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown24.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown24.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道3对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道3对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -742,8 +742,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown24.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown24.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道3对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道3对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -753,12 +753,12 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox7.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox7.Text & ","
             Else
                 ' A second non-TCP MODBUS C channel among channels 0 to 3 is reported here.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道3协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道3协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -767,19 +767,19 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' This channel's station number is compared with those appended by MODBUS C channels 0
             ' to 2.
-            If (InStr(1, RDNUM, NumericUpDown7.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown7.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown7.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown7.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown7.Value)
             Else
                 If ComboBox8.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown7.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道3站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道3站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -788,7 +788,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown7.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown7.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown7.Value)
                 End If
             End If
@@ -798,8 +798,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown16.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown16.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道3本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道3本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -824,8 +824,8 @@ Partial Public Class frmClient
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown17.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown17.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道4本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道4本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -836,8 +836,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown17.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道4本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道4本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -861,8 +861,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox8.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道4对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道4对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -873,11 +873,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox8.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox8.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox8.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown25.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown25.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道4对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道4对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -891,8 +891,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown25.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown25.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道4对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道4对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -908,8 +908,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown25.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown25.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道4对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道4对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -919,13 +919,13 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox8.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox8.Text & ","
             Else
                 ' Only one non-TCP MODBUS C channel is allowed across all eight channels. This is
                 ' the same rule applied to channel 4.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道4协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道4协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -934,18 +934,18 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' The station number is appended on success so that channels 5 to 7 see it.
-            If (InStr(1, RDNUM, NumericUpDown8.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown8.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown8.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown8.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown8.Value)
             Else
                 If ComboBox10.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown8.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道4站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道4站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -954,7 +954,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown8.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown8.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown8.Value)
                 End If
             End If
@@ -964,8 +964,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown17.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown17.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道4本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道4本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -990,8 +990,8 @@ Partial Public Class frmClient
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown18.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown18.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道5本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道5本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1002,8 +1002,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown18.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道5本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道5本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1027,8 +1027,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox9.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道5对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道5对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1039,11 +1039,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox9.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox9.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox9.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown26.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown26.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道5对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道5对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1057,8 +1057,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown26.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown26.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道5对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道5对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1074,8 +1074,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown26.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown26.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道5对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道5对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1085,13 +1085,13 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox9.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox9.Text & ","
             Else
                 ' If any of channels 0 to 4 already took the non-TCP slot, channel 5 is reported
                 ' here.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道5协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道5协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1100,19 +1100,19 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' A repeat with an earlier channel's station number fails only if this channel uses
             ' TCP.
-            If (InStr(1, RDNUM, NumericUpDown9.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown9.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown9.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown9.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown9.Value)
             Else
                 If ComboBox12.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown9.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道5站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道5站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1121,7 +1121,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown9.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown9.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown9.Value)
                 End If
             End If
@@ -1131,8 +1131,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown18.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown18.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道5本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道5本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1156,8 +1156,8 @@ Partial Public Class frmClient
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown19.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown19.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道6本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道6本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1168,8 +1168,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown19.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道6本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道6本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1193,8 +1193,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox10.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道6对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道6对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1205,11 +1205,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox10.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox10.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox10.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown27.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown27.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道6对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道6对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1223,8 +1223,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown27.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown27.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道6对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道6对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1240,8 +1240,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown27.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown27.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道6对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道6对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1251,12 +1251,12 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox10.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox10.Text & ","
             Else
                 ' The non-TCP slot may already be held by any of channels 0 to 5.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道6协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道6协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1265,19 +1265,19 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' The station list at this point holds the numbers of every MODBUS C channel before
             ' this one.
-            If (InStr(1, RDNUM, NumericUpDown10.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown10.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown10.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown10.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown10.Value)
             Else
                 If ComboBox14.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown10.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道6站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道6站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1286,7 +1286,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown10.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown10.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown10.Value)
                 End If
             End If
@@ -1296,8 +1296,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown19.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown19.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道6本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道6本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1315,14 +1315,14 @@ Partial Public Class frmClient
         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("协议：" & ComboBox16.Text)
         If ComboBox15.Text = "MODBUS C连接" Then
             If (NumericUpDown20.Value >= 0 And NumericUpDown20.Value <= 65534) Then
-                ' The last local port is compared against all seven earlier MODBUS C ports.
+                ' The last local port is compared against the MODBUS C local ports of channels 0 to 6.
                 If (InStr(1, PORTNUM, DATALEN(Hex(NumericUpDown20.Value), 4)) = 0) Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown20.Value)
                     PORTNUM = PORTNUM & DATALEN(Hex(NumericUpDown20.Value), 4) & ","
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown20.Value & "-端口号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道7本站端口号重复（MODBUS C连接端口不能重复）"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道7本站端口号重复（MODBUS C连接端口不能重复）"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1333,8 +1333,8 @@ Partial Public Class frmClient
                 End If
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown20.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道7本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道7本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1357,8 +1357,8 @@ Partial Public Class frmClient
                 Next TF
                 If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox11.Text & "-范围出错(000.000.000.001~223.255.255.254)")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道7对象IP地址不在000.000.000.001~223.255.255.254"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道7对象IP地址不在000.000.000.001~223.255.255.254"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1369,11 +1369,11 @@ Partial Public Class frmClient
                 Else
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象IP地址：" & MaskedTextBox11.Text)
                 End If
-                If InStr(1, PORTNUMTD, MaskedTextBox11.Text) <> 0 Then
+                If InStr(1, 对象IP列表, MaskedTextBox11.Text) <> 0 Then
                     If InStr(1, TDPORTNUM, DATALEN(Hex(NumericUpDown28.Value), 4)) <> 0 Then
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown28.Value & "-IP地址与端口不能都相同")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道7对象IP地址与对象端口已被设置"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道7对象IP地址与对象端口已被设置"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1387,8 +1387,8 @@ Partial Public Class frmClient
                             TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown28.Value), 4) & ","
                         Else
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown28.Value & "-范围出错（1~~65534）")
-                            TG = True
-                            NEWTX(I) = "协议选择-以太网通道7对象端口号范围出错：1~~65534"
+                            有错误 = True
+                            错误信息(I) = "协议选择-以太网通道7对象端口号范围出错：1~~65534"
                             I = I + 1
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                             编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1404,8 +1404,8 @@ Partial Public Class frmClient
                         TDPORTNUM = TDPORTNUM & DATALEN(Hex(NumericUpDown28.Value), 4) & ","
                     Else
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("对象端口号：" & NumericUpDown28.Value & "-范围出错（1~~65534）")
-                        TG = True
-                        NEWTX(I) = "协议选择-以太网通道7对象端口号范围出错：1~~65534"
+                        有错误 = True
+                        错误信息(I) = "协议选择-以太网通道7对象端口号范围出错：1~~65534"
                         I = I + 1
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1415,13 +1415,13 @@ Partial Public Class frmClient
                         编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(3).SelectedImageIndex = 3
                     End If
                 End If
-                PORTNUMTD = PORTNUMTD & MaskedTextBox11.Text & ","
+                对象IP列表 = 对象IP列表 & MaskedTextBox11.Text & ","
             Else
                 ' After this check at most one MODBUS C channel in the whole set uses a non-TCP
                 ' protocol, unless errors were reported.
-                If FGNet = True Then
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道7协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
+                If 已选UDP = True Then
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道7协议选UDP出错，MODBUS C连接只能选择一路UDP协议"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1430,19 +1430,19 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(0).SelectedImageIndex = 3
                 Else
-                    FGNet = True
+                    已选UDP = True
                 End If
             End If
             ' A station number that passes here is appended, but nothing reads the list after this
             ' channel.
-            If (InStr(1, RDNUM, NumericUpDown11.Value & ",") = 0) Then
-                RDNUM = RDNUM & NumericUpDown11.Value & ","
+            If (InStr(1, 站号列表, NumericUpDown11.Value & ",") = 0) Then
+                站号列表 = 站号列表 & NumericUpDown11.Value & ","
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown11.Value)
             Else
                 If ComboBox16.Text = "TCP" Then
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown11.Value & "-站号重复")
-                    TG = True
-                    NEWTX(I) = "协议选择-以太网通道7站号重复"
+                    有错误 = True
+                    错误信息(I) = "协议选择-以太网通道7站号重复"
                     I = I + 1
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1451,7 +1451,7 @@ Partial Public Class frmClient
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).ImageIndex = 3
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Item(4).SelectedImageIndex = 3
                 Else
-                    RDNUM = RDNUM & NumericUpDown11.Value & ","
+                    站号列表 = 站号列表 & NumericUpDown11.Value & ","
                     编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("站号：" & NumericUpDown11.Value)
                 End If
             End If
@@ -1461,8 +1461,8 @@ Partial Public Class frmClient
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown20.Value)
             Else
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Item(TC1).Nodes.Add("本站端口号：" & NumericUpDown20.Value & "-范围出错（1~65534）")
-                TG = True
-                NEWTX(I) = "协议选择-以太网通道7本站端口号范围出错：1~65534"
+                有错误 = True
+                错误信息(I) = "协议选择-以太网通道7本站端口号范围出错：1~65534"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1494,8 +1494,8 @@ Partial Public Class frmClient
             Next TF
             If TD(0) > 255 Or TD(1) > 255 Or TD(2) > 255 Or TD(3) > 255 Then
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).Nodes.Add("SNTP服务器IP地址：" & MaskedTextBox12.Text & "-范围出错")
-                TG = True
-                NEWTX(I) = "时间SNTP参数-SNTP服务器IP地址范围不在000.000.000.000～255.255.255.255"
+                有错误 = True
+                错误信息(I) = "时间SNTP参数-SNTP服务器IP地址范围不在000.000.000.000～255.255.255.255"
                 I = I + 1
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(0).Nodes.Item(TC0).SelectedImageIndex = 3
@@ -1533,16 +1533,16 @@ Partial Public Class frmClient
             ' Messages are numbered from 1 in the order the checks ran. Child TF holds message TF
             ' because the summary node starts with no children.
             For TF = 0 To I - 1
-                编译参数.TreeView1.Nodes.Item(1).Nodes.Add(TF + 1 & "、" & NEWTX(TF))
+                编译参数.TreeView1.Nodes.Item(1).Nodes.Add(TF + 1 & "、" & 错误信息(TF))
                 编译参数.TreeView1.Nodes.Item(1).Nodes.Item(TF).ImageIndex = 3
                 编译参数.TreeView1.Nodes.Item(1).Nodes.Item(TF).SelectedImageIndex = 3
             Next TF
         End If
         编译参数.TreeView1.EndUpdate()
-        ' When B = 1 and TG is still False, the dialog is not shown and 参数生成下载 runs directly. Any
-        ' value of B other than 1 only shows the results, whatever TG is.
-        If B = 1 Then        '*******************************************************************  写参数时发生错误则停止写
-            If TG = True Then
+        ' When 编译后下载 = 1 and 有错误 is still False, the dialog is not shown and 参数生成下载 runs directly. Any
+        ' value of 编译后下载 other than 1 only shows the results, whatever 有错误 is.
+        If 编译后下载 = 1 Then        '*******************************************************************  写参数时发生错误则停止写
+            If 有错误 = True Then
                 编译参数.ShowDialog()
             Else
                 参数生成下载()
