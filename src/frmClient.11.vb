@@ -19,7 +19,7 @@ Partial Public Class frmClient
         FCS2Tmp = fcscheck(outdata, n)
         outdata(n + 1) = "&H" & Hex(Asc(Mid$(FCS2Tmp, 1, 1)))
         outdata(n + 2) = "&H" & Hex(Asc(Mid$(FCS2Tmp, 2, 1)))
-        outdata(0) = "&h" & Hex(&H52)
+        outdata(0) = &H52
         Try
             Indata = ""
             Timer4.Enabled = True

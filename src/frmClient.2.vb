@@ -7,7 +7,6 @@ Imports System.IO.Ports
 Partial Public Class frmClient
     Inherits System.Windows.Forms.Form
 
-    'Windows 窗体设计器所必需的
 
     Dim 初始化完成 As Boolean = False
     Dim 参数文件路径 As String = ""

@@ -11,7 +11,7 @@ Partial Public Class frmClient
         Dim a As Byte
         Dim IPA1 As String
         Dim Com_Type As String
-        Dim id As System.Windows.Forms.ListViewItem()
+        Dim 连接行 As System.Windows.Forms.ListViewItem()
         软件名 = "ENET参数配置"
         ETYNQK = TextBox12.Text
         ComboBox1.Items.Add("TCP")
@@ -157,19 +157,19 @@ Partial Public Class frmClient
 
         ' Eight rows for connections 0 to 7. Each row gets six sub-items to fill the seven
         ' columns.
-        ReDim id(7)
+        ReDim 连接行(7)
 
 
         For a = 0 To 7
-            id(a) = New ListViewItem(CStr(a))
-            id(a).SubItems.Add("")
-            id(a).SubItems.Add("")
-            id(a).SubItems.Add("")
-            id(a).SubItems.Add("")
-            id(a).SubItems.Add("")
-            id(a).SubItems.Add("")
+            连接行(a) = New ListViewItem(CStr(a))
+            连接行(a).SubItems.Add("")
+            连接行(a).SubItems.Add("")
+            连接行(a).SubItems.Add("")
+            连接行(a).SubItems.Add("")
+            连接行(a).SubItems.Add("")
+            连接行(a).SubItems.Add("")
         Next
-        ListView1.Items.AddRange(id)
+        ListView1.Items.AddRange(连接行)
         plain_text = ""
         Dim index As Byte
         Dim CRC As Integer
@@ -318,7 +318,7 @@ Partial Public Class frmClient
         Catch ex As Exception
         End Try
     End Sub
-    Private Function ENET_IP(ByVal MIPD As String) As String
+    Private Function ENET_IP(ByVal 主机名 As String) As String
         Dim sIPA As String
         Dim myIPAddressList() As IPAddress
 
@@ -327,7 +327,7 @@ Partial Public Class frmClient
         Try
             ' An IP literal passed here is returned as is. A failed lookup, or one with no IPv4
             ' entry, yields "".
-            myIPAddressList = Dns.GetHostAddresses(MIPD)
+            myIPAddressList = Dns.GetHostAddresses(主机名)
 
             For Each tmp In myIPAddressList
                 If tmp.AddressFamily = AddressFamily.InterNetwork Then
@@ -344,7 +344,7 @@ Partial Public Class frmClient
 
 
     End Function
-    Private Sub 连接网络() '按钮单击事件
+    Private Sub 连接网络()
         ' Connecting on a separate thread keeps a slow Connect from freezing the form.
         myThread = New System.Threading.Thread(AddressOf TXData)
         myThread.Start()
@@ -367,8 +367,7 @@ Partial Public Class frmClient
             Next
             ENETIP = ipb(0) & "." & ipb(1) & "." & ipb(2) & "." & ipb(3)
         End If
-        ' 5556 is also the local port the connection handlers force for MELSOFT connections.
-        EndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(ENETIP), 5556)
+        EndPoint = New Net.IPEndPoint(Net.IPAddress.Parse(ENETIP), MELSOFT端口)
         cliSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
         Try
             cliSocket.Connect(EndPoint)
@@ -404,45 +403,45 @@ Partial Public Class frmClient
 
 
     ''' <summary>
-    ''' Picks a MODBUS station number for slot INB that no other enabled slot uses. Disabled slots
+    ''' Picks a MODBUS station number for slot 通道号 that no other enabled slot uses. Disabled slots
     ''' are ignored.
     ''' </summary>
-    Function MODBUS从站站号排列(ByVal INB As Byte) As Byte
-        Dim DJJSH As Byte
-        Dim GRYZHM(7) As System.Windows.Forms.NumericUpDown
-        Dim JJK As Byte
-        Dim DZFW As String
+    Function MODBUS从站站号排列(ByVal 通道号 As Byte) As Byte
+        Dim 通道 As Byte
+        Dim 站号框(7) As System.Windows.Forms.NumericUpDown
+        Dim 站号 As Byte
+        Dim 已用站号 As String
 
-        DZFW = ""
-        GRYZHM(0) = NumericUpDown4
-        GRYZHM(1) = NumericUpDown5
-        GRYZHM(2) = NumericUpDown6
-        GRYZHM(3) = NumericUpDown7
-        GRYZHM(4) = NumericUpDown8
-        GRYZHM(5) = NumericUpDown9
-        GRYZHM(6) = NumericUpDown10
-        GRYZHM(7) = NumericUpDown11
+        已用站号 = ""
+        站号框(0) = NumericUpDown4
+        站号框(1) = NumericUpDown5
+        站号框(2) = NumericUpDown6
+        站号框(3) = NumericUpDown7
+        站号框(4) = NumericUpDown8
+        站号框(5) = NumericUpDown9
+        站号框(6) = NumericUpDown10
+        站号框(7) = NumericUpDown11
 
-        JJK = 0
-        JJK = 1
-        ' JJK ends as 1 plus the number of other enabled slots. Their numbers are collected as
+        站号 = 0
+        站号 = 1
+        ' 站号 ends as 1 plus the number of other enabled slots. Their numbers are collected as
         ' "n," entries.
-        For DJJSH = 0 To 7
-            If DJJSH <> INB Then
-                If GRYZHM(DJJSH).Enabled = True Then
-                    JJK = JJK + 1
-                    DZFW = DZFW & GRYZHM(DJJSH).Text & ","
+        For 通道 = 0 To 7
+            If 通道 <> 通道号 Then
+                If 站号框(通道).Enabled = True Then
+                    站号 = 站号 + 1
+                    已用站号 = 已用站号 & 站号框(通道).Text & ","
                 End If
             End If
         Next
-        If DZFW <> "" Then
+        If 已用站号 <> "" Then
             ' If that count is already taken, the lowest unused number from 1 upward is chosen
             ' instead. Example: others hold 1, 2 and 4, the count 4 is taken, so the result is 3.
-            If InStr(1, DZFW, CStr(JJK) & ",") <> 0 Then
-                JJK = 1
-                For DJJSH = 0 To 7
-                    If InStr(1, DZFW, CStr(JJK) & ",") <> 0 Then
-                        JJK = JJK + 1
+            If InStr(1, 已用站号, CStr(站号) & ",") <> 0 Then
+                站号 = 1
+                For 通道 = 0 To 7
+                    If InStr(1, 已用站号, CStr(站号) & ",") <> 0 Then
+                        站号 = 站号 + 1
                     Else
                         Exit For
                     End If
@@ -451,11 +450,11 @@ Partial Public Class frmClient
         End If
 
         ' Results of 8 or more, or 0, fall back to 1.
-        If JJK >= 8 Or JJK = 0 Then
-            JJK = 1
+        If 站号 >= 8 Or 站号 = 0 Then
+            站号 = 1
         End If
 
-        MODBUS从站站号排列 = JJK
+        MODBUS从站站号排列 = 站号
 
     End Function
 
@@ -468,7 +467,7 @@ Partial Public Class frmClient
             ComboBox1.Text = "TCP"
             ComboBox1.Enabled = False
             NumericUpDown4.Enabled = False
-            NumericUpDown13.Value = 5556
+            NumericUpDown13.Value = MELSOFT端口
             NumericUpDown4.Value = 0
             NumericUpDown29.Enabled = False
         ElseIf ComboBox2.Text = "MODBUS C连接" Then
@@ -520,7 +519,7 @@ Partial Public Class frmClient
             ComboBox4.Text = "TCP"
             ComboBox4.Enabled = False
             NumericUpDown5.Enabled = False
-            NumericUpDown14.Value = 5556
+            NumericUpDown14.Value = MELSOFT端口
             NumericUpDown5.Value = 0
             NumericUpDown30.Enabled = False
         ElseIf ComboBox3.Text = "MODBUS C连接" Then
@@ -567,7 +566,7 @@ Partial Public Class frmClient
             ComboBox6.Text = "TCP"
             ComboBox6.Enabled = False
             NumericUpDown6.Enabled = False
-            NumericUpDown15.Value = 5556
+            NumericUpDown15.Value = MELSOFT端口
             NumericUpDown6.Value = 0
             NumericUpDown31.Enabled = False
         ElseIf ComboBox5.Text = "MODBUS C连接" Then

@@ -9,7 +9,7 @@ Partial Public Class frmClient
 
     Private Sub ComboBox7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox7.SelectedIndexChanged
 
-        ' Each protocol choice fixes which fields of connection 1 are editable. A field that a
+        ' Each protocol choice fixes which fields of connection 3 are editable. A field that a
         ' protocol does not use is disabled and, where set here, zeroed so no stale value stays
         ' behind.
         If ComboBox7.Text = "MELSOFT连接" Then
@@ -21,7 +21,7 @@ Partial Public Class frmClient
             ComboBox8.Text = "TCP"
             ComboBox8.Enabled = False
             NumericUpDown7.Enabled = False
-            NumericUpDown16.Value = 5556
+            NumericUpDown16.Value = MELSOFT端口
             NumericUpDown7.Value = 0
             NumericUpDown32.Enabled = False
 
@@ -34,7 +34,7 @@ Partial Public Class frmClient
             ' The station number depends on the transport at the moment the protocol is picked.
             ' Under UDP it is forced to 0 and locked.
             If ComboBox8.Text = "TCP" Then
-                ' Connections 1 to 5 read entries 3 to 7 of MODBUS从站站号排列. The entry must lie
+                ' Connections 3 to 7 pass their own number to MODBUS从站站号排列. The result must lie
                 ' within this control's Minimum..Maximum, or the Value assignment throws.
                 NumericUpDown7.Value = MODBUS从站站号排列(3)
                 NumericUpDown7.Enabled = True
@@ -81,7 +81,7 @@ Partial Public Class frmClient
             ComboBox10.Text = "TCP"
             ComboBox10.Enabled = False
             NumericUpDown8.Enabled = False
-            NumericUpDown17.Value = 5556
+            NumericUpDown17.Value = MELSOFT端口
             NumericUpDown8.Value = 0
             NumericUpDown33.Enabled = False
 
@@ -135,7 +135,7 @@ Partial Public Class frmClient
             ComboBox12.Text = "TCP"
             ComboBox12.Enabled = False
             NumericUpDown9.Enabled = False
-            NumericUpDown18.Value = 5556
+            NumericUpDown18.Value = MELSOFT端口
             NumericUpDown9.Value = 0
             NumericUpDown34.Enabled = False
 
@@ -183,7 +183,7 @@ Partial Public Class frmClient
 
     Private Sub ComboBox13_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox13.SelectedIndexChanged
 
-        ' Only connection 4 drives time synchronisation. Every choice except SNTP resets
+        ' Only connection 6 drives time synchronisation. Every choice except SNTP resets
         ' ComboBox17 to "不使用", and the SNTP branch leaves it as the user set it.
         If ComboBox13.Text = "MELSOFT连接" Then
             ComboBox17.Text = "不使用"
@@ -193,7 +193,7 @@ Partial Public Class frmClient
             ComboBox14.Text = "TCP"
             ComboBox14.Enabled = False
             NumericUpDown10.Enabled = False
-            NumericUpDown19.Value = 5556
+            NumericUpDown19.Value = MELSOFT端口
             NumericUpDown27.Value = 0
             NumericUpDown10.Value = 0
             NumericUpDown35.Enabled = False
@@ -237,7 +237,7 @@ Partial Public Class frmClient
             ' at 123, the standard SNTP server port. Both fields are disabled so the user cannot
             ' change them.
             NumericUpDown19.Value = 5559
-            NumericUpDown27.Value = 123
+            NumericUpDown27.Value = SNTP端口
             NumericUpDown10.Enabled = False
             NumericUpDown10.Value = 0
             NumericUpDown35.Enabled = False
@@ -256,7 +256,7 @@ Partial Public Class frmClient
             ComboBox16.Text = "TCP"
             ComboBox16.Enabled = False
             NumericUpDown11.Enabled = False
-            NumericUpDown20.Value = 5556
+            NumericUpDown20.Value = MELSOFT端口
             NumericUpDown11.Value = 0
             NumericUpDown36.Enabled = False
 
@@ -308,7 +308,7 @@ Partial Public Class frmClient
             TreeView1.SelectedNode = TreeView1.Nodes(0).Nodes(0)
 
         ElseIf TabControl1.SelectedTab.Text = "时间SNTP" Then
-            ' The SNTP page is usable only while connection 4 is set to SNTP. Otherwise time sync
+            ' The SNTP page is usable only while connection 6 is set to SNTP. Otherwise time sync
             ' is forced off and the group is locked.
             If ComboBox13.Text = "SNTP连接" Then
                 GroupBox7.Enabled = True
@@ -385,7 +385,7 @@ Partial Public Class frmClient
 
     Public Sub 软件参数保存()
         Dim a As String
-        Dim filepath As String
+        Dim 文件内容 As String
 
         a = 参数文件路径
 
@@ -403,19 +403,19 @@ Partial Public Class frmClient
             ' For example, 参数文件路径 "D:\p", 串口号 3 and baud 9600 give the lines "路径：D:\p", "COM：3"
             ' and "Baud：9600". A Nothing path concatenates as empty, leaving "路径：" with no value.
             a = "路径：" & a & vbNewLine & "COM：" & 串口号 & vbNewLine & "Baud：" & 设置通讯波特率 & vbNewLine
-            filepath = a & "Com Type:" & ToolStripStatusLabel3.Text & vbNewLine & "Enet IP:" & ToolStripStatusLabel9.Text & vbNewLine & "Enet M:" & ToolStripStatusLabel8.Text & vbNewLine
+            文件内容 = a & "Com Type:" & ToolStripStatusLabel3.Text & vbNewLine & "Enet IP:" & ToolStripStatusLabel9.Text & vbNewLine & "Enet M:" & ToolStripStatusLabel8.Text & vbNewLine
 
             ' PrintLine adds its own line end after the trailing vbNewLine, so the file ends with
             ' a blank line.
-            PrintLine(1, filepath)
+            PrintLine(1, 文件内容)
             FileClose(1)
         Else
             FileOpen(1, My.Application.Info.DirectoryPath & "\SETUP.ini", OpenMode.Output)
 
-            a = "路径：" & a & vbNewLine & "COM：" & CStr(串口号) & vbNewLine & "Baud：" & 设置通讯波特率 & vbNewLine
-            filepath = a & "Com Type:" & ToolStripStatusLabel3.Text & vbNewLine & "Enet IP:" & ToolStripStatusLabel9.Text & vbNewLine & "Enet M:" & ToolStripStatusLabel8.Text & vbNewLine
+            a = "路径：" & a & vbNewLine & "COM：" & 串口号 & vbNewLine & "Baud：" & 设置通讯波特率 & vbNewLine
+            文件内容 = a & "Com Type:" & ToolStripStatusLabel3.Text & vbNewLine & "Enet IP:" & ToolStripStatusLabel9.Text & vbNewLine & "Enet M:" & ToolStripStatusLabel8.Text & vbNewLine
 
-            PrintLine(1, filepath)
+            PrintLine(1, 文件内容)
             FileClose(1)
         End If
         ' This runs on both paths, so a newly created file is hidden too. The next save depends on

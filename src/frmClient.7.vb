@@ -1,6 +1,5 @@
 Imports System.Net.Sockets
 Imports System.IO
-Imports SocketClient.ClsSocket
 Imports System.IO.Ports
 
 
@@ -36,24 +35,24 @@ Partial Public Class frmClient
         ComboBox11.Text = "MODBUS S连接"
         ComboBox13.Text = "SNTP连接"
         ComboBox15.Text = "MELSOFT连接"
-        ' Channels 1 to 8 use ComboBox2, 3, 5, 7, 9, 11, 13 and 15 for the type, with ports in
-        ' NumericUpDown13 to 20. Channel 6 takes the standard Modbus TCP port 502 and channel 7
-        ' the SNTP port 123.
-        NumericUpDown13.Value = 5556
-        NumericUpDown14.Value = 5556
-        NumericUpDown15.Value = 5556
-        NumericUpDown16.Value = 5556
-        NumericUpDown17.Value = 5556
+        ' Connections 0 to 7 use ComboBox2, 3, 5, 7, 9, 11, 13 and 15 for the type, with local ports
+        ' in NumericUpDown13 to 20 and remote ports in NumericUpDown21 to 28. Connection 5 takes the
+        ' standard Modbus TCP port 502, and connection 6 (SNTP) local port 5559 and remote port 123.
+        NumericUpDown13.Value = MELSOFT端口
+        NumericUpDown14.Value = MELSOFT端口
+        NumericUpDown15.Value = MELSOFT端口
+        NumericUpDown16.Value = MELSOFT端口
+        NumericUpDown17.Value = MELSOFT端口
         NumericUpDown18.Value = 502
         NumericUpDown19.Value = 5559
-        NumericUpDown20.Value = 5556
+        NumericUpDown20.Value = MELSOFT端口
         NumericUpDown21.Value = 0
         NumericUpDown22.Value = 0
         NumericUpDown23.Value = 0
         NumericUpDown24.Value = 0
         NumericUpDown25.Value = 0
         NumericUpDown26.Value = 0
-        NumericUpDown27.Value = 123
+        NumericUpDown27.Value = SNTP端口
         NumericUpDown28.Value = 0
         MaskedTextBox4.Text = ""
         MaskedTextBox5.Text = ""
@@ -85,12 +84,8 @@ Partial Public Class frmClient
     End Sub
 
     Private Sub 参数复位ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 参数复位ToolStripMenuItem.Click
-        Dim KK As String
-        Dim CancelFlag As Integer
-        KK = "确定将所有参数设置恢复默认吗？"
         ' vbDefaultButton2 makes "No" the default, so pressing Enter does not wipe the settings.
-        CancelFlag = MsgBox(KK, vbCritical Or vbQuestion Or vbYesNo Or vbDefaultButton2, "参数恢复")
-        If CancelFlag = vbYes Then
+        If MsgBox("确定将所有参数设置恢复默认吗？", vbCritical Or vbQuestion Or vbYesNo Or vbDefaultButton2, "参数恢复") = vbYes Then
             参数恢复默认()
             参数恢复默认()
         Else
@@ -108,11 +103,7 @@ Partial Public Class frmClient
         TabControl1.SelectTab(0)
     End Sub
     Private Sub 退出ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 退出ToolStripMenuItem.Click
-        Dim KK As String
-        Dim CancelFlag As Integer
-        KK = "确定关闭本软件吗？"
-        CancelFlag = MsgBox(KK, vbCritical Or vbQuestion Or vbYesNo Or vbDefaultButton2, "关闭")
-        If CancelFlag = vbYes Then
+        If MsgBox("确定关闭本软件吗？", vbCritical Or vbQuestion Or vbYesNo Or vbDefaultButton2, "关闭") = vbYes Then
             Try
                 ' Environment.Exit ends the process at once, so the socket is closed below only
                 ' when IsConnected is false.
@@ -353,10 +344,10 @@ Partial Public Class frmClient
         Exit Sub
     End Sub
 
-    Private Sub 保存参数(ByVal MAME As String)
-        Dim WZ As String
+    Private Sub 保存参数(ByVal 文件路径 As String)
+        Dim 斜杠位置 As String
         Dim TX As String = ""
-        WZ = ""
+        斜杠位置 = ""
         Dim BZ As Boolean = False
         ' The file holds one "key:value" line per setting. A0001 is MaskedTextBox3 and A0002 is
         ' MaskedTextBox2, so the keys do not follow the control numbers, and a reader must match
@@ -448,19 +439,19 @@ Partial Public Class frmClient
         TX = TX & "A2008:" & NumericUpDown2.Value & vbCrLf
         TX = TX & "A2009:" & NumericUpDown3.Value & vbCrLf
         ' OpenMode.Output replaces any existing file with this name.
-        FileOpen(1, MAME, OpenMode.Output)
+        FileOpen(1, 文件路径, OpenMode.Output)
         ' PrintLine adds its own line terminator after the final vbCrLf, so the file ends with an
         ' empty line.
         PrintLine(1, TX)
         FileClose(1)
-        ' WZ holds the position of the last backslash. For "D:\cfg\x.enetprj" it is 7, and Mid(8,
+        ' 斜杠位置 holds the position of the last backslash. For "D:\cfg\x.enetprj" it is 7, and Mid(8,
         ' 16 - 7) gives "x.enetprj". With no backslash it is 0 and the whole name is kept.
-        WZ = InStrRev(MAME, "\")
-        设置文件名 = Mid(MAME, WZ + 1, Len(MAME) - WZ)
+        斜杠位置 = InStrRev(文件路径, "\")
+        设置文件名 = Mid(文件路径, 斜杠位置 + 1, Len(文件路径) - 斜杠位置)
         ' The title bar shows the short file name only after the write above has finished.
         Me.Text = 软件名 & " File Name:" & 设置文件名
         MsgBox("设置参数文件已保存，谢谢使用！" & vbCrLf & "保存文件名：" & 设置文件名, MsgBoxStyle.Information, "保存设置")
-        参数文件路径 = MAME
+        参数文件路径 = 文件路径
         软件参数保存()
     End Sub
 
