@@ -1,20 +1,20 @@
 Partial Public Class frmClient
     Inherits System.Windows.Forms.Form
 
-    'PS232版====================================================================开始
+    'RS232版====================================================================开始
     '求和校验
     ''' <summary>
     ''' Sends REDD as one frame: STX (2), each character's code, ETX (3), then the low byte of the
     ''' sum of everything after STX, written as two ASCII hex digits. outdata needs at least
-    ''' Len(REDD)+3 elements.
+    ''' Len(REDD)+4 elements.
     ''' </summary>
     Private Sub COM数据发送()
         '信息帧格式：STX +BCC 地址域+数据域(1字节,非数字格式） + ETX + BCC校验(字节) +NAK( 0D )
         '求和
         Try
-            Dim SUM, ii As UInt32
-            SUM = Len(REDD)
-            For ii = 1 To SUM
+            Dim len_red, ii As UInt32
+            len_red = Len(REDD)
+            For ii = 1 To len_red
                 outdata(ii) = "&H" & Hex(Asc(Mid(REDD, ii, 1)))
             Next
             ' After the loop ii is Len(REDD)+1, so ETX lands right after the last data byte and
@@ -40,10 +40,10 @@ Partial Public Class frmClient
             MessageBox.Show(ex.Message)
         End Try
     End Sub
-    Public Function fcscheck(ByVal outdata As Byte(), ByVal dd As UInt32) As String
+    Public Function fcscheck(ByVal outdata As Byte(), ByVal 末位 As UInt32) As String
         Dim i As UInt32
         fcscheck = 0
-        For i = 1 To dd
+        For i = 1 To 末位
             fcscheck = fcscheck + (outdata(i))
         Next
         fcscheck = Microsoft.VisualBasic.Right(Hex(fcscheck), 2)
@@ -247,18 +247,18 @@ Partial Public Class frmClient
     ''' Indata. Example: body "4131" gives 72+3 = 75, so SUMM1 = "37" and SUMM2 = "35".
     ''' </summary>
     Private Sub SUMM()
-        Dim SUM, LLL As UInt64
+        Dim SUM, 数据和 As UInt64
         Dim i As Byte
-        LLL = 0
+        数据和 = 0
         Dim s As String
         s = Mid(Indata, 3, Len(Indata) - 8)
         ' i and j are Byte, so at most 255 data bytes can be summed.
         i = Len(s) / 2
         For j As Byte = 1 To i
-            LLL = LLL + ("&h" & Microsoft.VisualBasic.Mid(s, j * 2 - 1, 2))
-            LLL = LLL And "&hFFFF"
+            数据和 = 数据和 + ("&h" & Microsoft.VisualBasic.Mid(s, j * 2 - 1, 2))
+            数据和 = 数据和 And "&hFFFF"
         Next
-        SUM = LLL + 3
+        SUM = 数据和 + 3
         s = Microsoft.VisualBasic.Right(Hex(SUM), 2)
         If Len(s) = 1 Then
             s = "0" & s
@@ -266,7 +266,7 @@ Partial Public Class frmClient
         SUMM1 = Hex(Asc(Mid(s, 1, 1)))
         SUMM2 = Hex(Asc(Mid(s, 2, 1)))
     End Sub
-    'PS232版====================================================================结束
+    'RS232版====================================================================结束
     Private Sub MaskedTextBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MaskedTextBox1.LostFocus
         'IP地址补位操作
         Dim S_REG As String
@@ -507,13 +507,13 @@ Partial Public Class frmClient
                 Timer2.Enabled = True
             Else
                 Indata = ""
-                ' The status text selects the transport. Serial retries resend the last 上一次发送个数
-                ' bytes of outdata, and network retries go through Timer4.
-                If ToolStripStatusLabel3.Text = "RS232" Then    'PS232版====================================================================开始
+                ' The status text selects the transport. Serial retries resend the first 上一次发送个数
+                ' bytes of outdata (the frame sent last), and network retries go through Timer4.
+                If ToolStripStatusLabel3.Text = "RS232" Then    'RS232版====================================================================开始
                     If SerialPort1.IsOpen = True Then
                         SerialPort1.Write(outdata, 0, 上一次发送个数)
                     End If
-                Else    'PS232版====================================================================结束
+                Else    'RS232版====================================================================结束
                     If IsConnected = True Then
                         Timer4.Enabled = True
                     End If
@@ -530,9 +530,9 @@ Partial Public Class frmClient
         Timer2.Enabled = False
         ToolStripProgressBar1.Value = 0
         正在通讯中 = False
-        If ToolStripStatusLabel3.Text = "RS232" Then    'PS232版====================================================================开始
+        If ToolStripStatusLabel3.Text = "RS232" Then    'RS232版====================================================================开始
             SerialPort1.Close()
-        Else    'PS232版====================================================================结束
+        Else    'RS232版====================================================================结束
             断开网络()
         End If
         If 接收类型 = "参数读取" Then
@@ -546,8 +546,8 @@ Partial Public Class frmClient
 
     Private Sub 上传_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 上传.Click
         If 正在通讯中 = False Then
-            ' 6 is MsgBoxResult.Yes. No is the default button, so Enter does not start a read.
-            If MsgBox("准备执行以太网的参数上传，请确认已将主板准备好再确定执行操作！" + Chr(13) + Chr(10) + "通讯方式：" + ToolStripStatusLabel3.Text, MsgBoxStyle.Information + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "参数上载") = 6 Then
+            ' No is the default button, so Enter does not start a read.
+            If MsgBox("准备执行以太网的参数上传，请确认已将主板准备好再确定执行操作！" + Chr(13) + Chr(10) + "通讯方式：" + ToolStripStatusLabel3.Text, MsgBoxStyle.Information + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "参数上载") = MsgBoxResult.Yes Then
                 参数读取()
             End If
         Else
@@ -557,7 +557,7 @@ Partial Public Class frmClient
 
     Private Sub 参数读取ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 参数读取ToolStripMenuItem.Click
         If 正在通讯中 = False Then
-            If MsgBox("准备执行以太网的参数上传，请确认已将主板准备好再确定执行操作！" + Chr(13) + Chr(10) + "通讯方式：" + ToolStripStatusLabel3.Text, MsgBoxStyle.Information + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "参数上载") = 6 Then
+            If MsgBox("准备执行以太网的参数上传，请确认已将主板准备好再确定执行操作！" + Chr(13) + Chr(10) + "通讯方式：" + ToolStripStatusLabel3.Text, MsgBoxStyle.Information + MsgBoxStyle.YesNo + MsgBoxStyle.DefaultButton2, "参数上载") = MsgBoxResult.Yes Then
                 参数读取()
             End If
         Else

@@ -9,39 +9,39 @@ Partial Public Class frmClient
 
         Dim sum As Integer
         Dim SUMRE As Integer
-        Dim SUM7 As Short
+        Dim 数据末位 As Short
 
         Dim RED1 As String
 
         Dim i As Short
 
-        Dim SGG As Short
+        Dim 解码末位 As Short
 
 
         Try
             RED1 = ""
             ' Skips the first byte and the last three. For example, 20 hex chars are 10 bytes, so
-            ' SGG = 5 and bytes 1..6 (chars 3..14) are decoded. Each byte becomes one character,
+            ' 解码末位 = 5 and bytes 1..6 (chars 3..14) are decoded. Each byte becomes one character,
             ' and those characters are themselves hex text.
-            SGG = (Len(RED) / 2) - 5
-            For i = 0 To SGG
-                RED1 = RED1 & Chr(Val(Val("&h" & Mid$(RED, 3 + i * 2, 2))))
+            解码末位 = (Len(RED) / 2) - 5
+            For i = 0 To 解码末位
+                RED1 = RED1 & Chr(Val("&h" & Mid$(RED, 3 + i * 2, 2)))
             Next i
             SUMRE = 0
             sum = 0
             ' Chars 1-4 hold the data length as a little-endian word, so "0400" means 4 bytes.
             ' Subtracting 1 turns the count into the last loop index. A length of 0 gives -1, the
             ' loop never runs, and the sum stays 0.
-            SUM7 = CDbl("&h" & Mid$(RED1, 3, 2) & Mid$(RED1, 1, 2)) - 1
-            For i = 0 To SUM7
+            数据末位 = CDbl("&h" & Mid$(RED1, 3, 2) & Mid$(RED1, 1, 2)) - 1
+            For i = 0 To 数据末位
                 ' Data bytes start at char 9 and are summed as plain integers with no masking.
-                SUMRE = SUMRE + CDbl("&h" & Mid$(RED1, 9 + i * 2, 2)) - 0
+                SUMRE = SUMRE + CDbl("&h" & Mid$(RED1, 9 + i * 2, 2))
             Next i
 
 
             ' The byte sum must equal the little-endian word in chars 5-8. Otherwise no field is
             ' touched.
-            If SUMRE = CDbl("&h" & Mid$(RED1, 7, 2) & Mid$(RED1, 5, 2)) - 0 Then
+            If SUMRE = CDbl("&h" & Mid$(RED1, 7, 2) & Mid$(RED1, 5, 2)) Then
 
                 ' Dropping two chars shifts every offset below by 2. Char 7 here is char 9, the
                 ' first data byte, before the trim.

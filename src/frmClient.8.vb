@@ -19,22 +19,21 @@ Partial Public Class frmClient
 
 
     ''' <summary>
-    ''' Loads the settings file at path MD into the form controls. MB chooses whether a confirmation
+    ''' Loads the settings file at path 文件路径 into the form controls. 显示提示 chooses whether a confirmation
     ''' message is shown after a successful load.
     ''' </summary>
-    Private Sub 提取文件(ByVal MB As Boolean, ByVal MD As String)
+    Private Sub 提取文件(ByVal 显示提示 As Boolean, ByVal 文件路径 As String)
         Dim 索引 As Integer
         Dim 参数类型 As String            '参数类型
         Dim 参数内容 As String            '参数内容
         Dim 行标识 As String
-        Dim A As String
-        Dim P() As Integer
+        Dim 键名 As String
         ' The file is read only when the path is non-empty and names an existing file, including
         ' read-only, hidden or system files. Any other path restores the defaults and leaves the
         ' title and the stored file name unchanged.
-        If Dir(MD, vbReadOnly + vbHidden + vbSystem) <> "" And MD <> "" Then
+        If Dir(文件路径, vbReadOnly + vbHidden + vbSystem) <> "" And 文件路径 <> "" Then
             ' File number 1 is used for the whole loop and must not already be open elsewhere.
-            FileOpen(1, MD, OpenMode.Input)
+            FileOpen(1, 文件路径, OpenMode.Input)
             Try
             Do Until EOF(1)
                 行标识 = LineInput(1)
@@ -44,8 +43,8 @@ Partial Public Class frmClient
                     ' Controls that need a number or a Boolean cannot convert those spaces.
                     If 参数内容 = "" Then 参数内容 = "    "
                     参数类型 = Strings.Left(行标识, 1)
-                    A = Mid(行标识, 1, InStr(1, 行标识, ":") - 1)
-                    索引 = Strings.Right(A, Len(A) - 1)
+                    键名 = Mid(行标识, 1, InStr(1, 行标识, ":") - 1)
+                    索引 = Strings.Right(键名, Len(键名) - 1)
                     ' Only type "A" lines are applied. Other types and unmatched indexes are
                     ' skipped. If an index appears twice, the later line wins.
                     If 参数类型 = "A" Then
@@ -137,19 +136,16 @@ Partial Public Class frmClient
                 End If
             Loop
             Finally
-            ' FileClose takes file numbers as an array, so this closes file number 1 only, also
-            ' when a bad value stops the load.
-            ReDim P(0)
-            P(0) = 1
-            FileClose(P)
+            ' Closes file number 1, also when a bad value stops the load.
+            FileClose(1)
             End Try
-            索引 = InStrRev(MD, "\", Len(MD), vbBinaryCompare)
-            设置文件名 = Mid(MD, 索引 + 1, Len(MD) - 索引)
+            索引 = InStrRev(文件路径, "\", Len(文件路径), vbBinaryCompare)
+            设置文件名 = Mid(文件路径, 索引 + 1, Len(文件路径) - 索引)
 
             Me.Text = 软件名 & " File Name:" & 设置文件名
-            ' The message takes its name from the open dialog rather than from MD. When MB is
+            ' The message takes its name from the open dialog rather than from 文件路径. When 显示提示 is
             ' True, the dialog must therefore already hold a selected file.
-            If MB = True Then MsgBox("已提取设置参数文件：" & CdlgOpen.SafeFileNames(0), vbInformation, "提取设置")
+            If 显示提示 = True Then MsgBox("已提取设置参数文件：" & CdlgOpen.SafeFileNames(0), vbInformation, "提取设置")
             软件参数保存()
         Else
             参数恢复默认()
