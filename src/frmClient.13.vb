@@ -99,7 +99,7 @@ Partial Public Class frmClient
             If IsConnected Then
                 ' Timer3 is started before Send, the same order as the serial path.
                 Timer3.Enabled = True
-                Dim nRet As Integer = cliSocket.Send(outdata)
+                cliSocket.Send(outdata)
             Else
                 ' On failure the expected reply type is cleared and Timer3 is stopped, so no late
                 ' reply is processed. Timer2 is started again.

@@ -97,70 +97,70 @@ Partial Public Class frmClient
     End Sub
 
     ''' <summary>
-    ''' Maps fault code B, plus detail code D, to a description and advice. D is consulted only when
-    ''' B is 6391 through 6399's catch-all 6399. An unmatched code leaves 详细故障 and 故障建议 holding
+    ''' Maps fault code 故障代码, plus detail code 详细代码, to a description and advice. 详细代码 is consulted only when
+    ''' 故障代码 is 6399. An unmatched code leaves 详细故障 and 故障建议 holding
     ''' whatever the previous call set, so callers should not assume they were reset.
     ''' </summary>
-    Private Sub 故障记录详细与建议(ByVal B As Integer, ByVal D As Integer)
+    Private Sub 故障记录详细与建议(ByVal 故障代码 As Integer, ByVal 详细代码 As Integer)
         '   显示故障解决详情
-        If B = 6391 Then
+        If 故障代码 = 6391 Then
             详细故障 = "端口初始化失败"
             故障建议 = "1、请查看D8406的b8-b15判断对应的哪个端口初始化失败；"
-        ElseIf B = 6392 Then
+        ElseIf 故障代码 = 6392 Then
             详细故障 = "STM32与以太网W5500通讯超时"
             故障建议 = "1、确认参数设置软件的SPI速率与SPI端口选择正确；" & vbNewLine & "2、确认W5500外围等硬件没有异常；"
-        ElseIf B = 6393 Then
+        ElseIf 故障代码 = 6393 Then
             详细故障 = "IP地址冲突"
             故障建议 = "1、请重新修改IP地址；"
-        ElseIf B = 6390 Then
+        ElseIf 故障代码 = 6390 Then
             详细故障 = "以太网参数检验出错"
             故障建议 = "1、请重新下载以太网参数；"
-        ElseIf B = 6398 Then
+        ElseIf 故障代码 = 6398 Then
             详细故障 = "没有开启MODBUS TCP服务器/客户端功能或以太网功能没有开启"
             故障建议 = "1、MODBUS TCP服务器功能-没有购买该功能或在参数设置软件上开启该功能；" & vbNewLine & "2、MODBUS TCP客户端-没有购买该功能或在参数设置软件上开启该功能；" & vbNewLine & "3、确认参数设置软件上的MODBUS服务器/客户端/以太网功能是否开启；"
-        ElseIf B = 6399 Then
+        ElseIf 故障代码 = 6399 Then
             ' Detail codes are compared as hex literals, for example &H3E8 is 1000 and &H3EF is
-            ' 1003.
-            If D = &H2F1 Then
+            ' 1007.
+            If 详细代码 = &H2F1 Then
                 详细故障 = "以太网适配器IP地址的设定值有误"
                 故障建议 = "1、修改IP地址，级别设为A/B/C。"
-            ElseIf D = &H2F9 Then
+            ElseIf 详细代码 = &H2F9 Then
                 详细故障 = "指定默认路由器IP地址时，子网掩码域的设定值为容许范围外"
                 故障建议 = "1、修改子网掩码 ( 容许范围 :192.0.0.0 ～255.255.255.252)。"
-            ElseIf D = &H2FB Then
+            ElseIf 详细代码 = &H2FB Then
                 详细故障 = "指定默认路由器IP地址时，默认路由器IP地址的设定值有误"
                 故障建议 = "1、修改IP地址。 级别设为A/B/C。"
-            ElseIf D = &H2FC Then
+            ElseIf 详细代码 = &H2FC Then
                 详细故障 = "指定默认路由器IP地址时，以太网适配器的IP地址和默认路由器IP地址不属于同一网络地址"
                 故障建议 = "1、修改IP地址。 级别设为A/B/C。"
-            ElseIf D = &H352 Then
+            ElseIf 详细代码 = &H352 Then
                 详细故障 = "未能接收SNTP服务器的响应"
                 故障建议 = "1、确认网络上连接了 SNTP 服务器" & vbNewLine & "2、修改 IP 地址。"
-            ElseIf D = &H38F Then
+            ElseIf 详细代码 = &H38F Then
                 详细故障 = "在 TCP/IP 通信时发生接收出错"
                 故障建议 = "1、确认对方设备的动作。" & vbNewLine & "2、线路中有时会出现包拥挤的情况，经过任意时间后再发送。" & vbNewLine & "3、确认链接电缆是否松脱。"
-            ElseIf D = &H3E8 Then
+            ElseIf 详细代码 = &H3E8 Then
                 详细故障 = "MODBUS客户端FROM/TO指令长度范围出错"
                 故障建议 = "1、确认该指令的读取写入长度在范围内" & vbNewLine & "2、详细参考ENET网络通讯功能手册。"
-            ElseIf D = &H3E9 Then
+            ElseIf 详细代码 = &H3E9 Then
                 详细故障 = "MODBUS客户端FROM/TO使用不支持的命令"
                 故障建议 = "1、使用支持的指令；" & vbNewLine & "2、详细参考ENET网络通讯功能手册。"
-            ElseIf D = &H3EA Then
+            ElseIf 详细代码 = &H3EA Then
                 详细故障 = "MODBUS客户端FROM/TO选择的协议与参数的协议不一致"
                 故障建议 = "1、以太网参数设置软件上的协议与选择需要与FROM/TO的一致；" & vbNewLine & "2、设置好以太网参数软件的协议下载或修改D8438。"
-            ElseIf D = &H3EB Then
+            ElseIf 详细代码 = &H3EB Then
                 详细故障 = "MODBUS客户端主板与服务器没有连接上"
                 故障建议 = "1、确认以太网的IP，端口等参数一致正确；" & vbNewLine & "2、设置STM32与W5500通讯无异常。"
-            ElseIf D = &H3EC Then
+            ElseIf 详细代码 = &H3EC Then
                 详细故障 = "MODBUS客户端接收超时"
                 故障建议 = "1、合理设置好以太网参数设置上的超时时间；" & vbNewLine & "2、确认以太网参数设置与连接无异常。"
-            ElseIf D = &H3ED Then
+            ElseIf 详细代码 = &H3ED Then
                 详细故障 = "MODBUS客户端FROM/TO指令从站地址范围出错 "
                 故障建议 = "1、请选择正确范围的从站地址；" & vbNewLine & "2、详细参考ENET网络通讯功能手册。"
-            ElseIf D = &H3EE Then
+            ElseIf 详细代码 = &H3EE Then
                 详细故障 = "MODBUS客户端FROM/TO指令接收的数据命令或地址不一致"
                 故障建议 = "1、可能干扰或包拥挤；" & vbNewLine & "2、确认以太网参数设置与连接无异常。"
-            ElseIf D = &H3EF Then
+            ElseIf 详细代码 = &H3EF Then
                 详细故障 = "MODBUS客户端FROM/TO指令接收与发送的传输标志不一致"
                 故障建议 = "1、可能干扰或包拥挤；" & vbNewLine & "2、确认以太网参数设置与连接无异常。"
             End If
@@ -201,14 +201,15 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 0 of eight. The handlers pair ComboBox1/2, 4/3, 6/5 … 16/15 with station array
-    ''' indexes 0 to 7. They act only when the mode box reads "MODBUS C连接". TCP restores the stored
-    ''' station number and enables its fields. Any other protocol zeroes and disables them.
+    ''' Channel 0 of eight. The handlers pair ComboBox1/2, 4/3, 6/5 … 16/15 with slots 0 to 7 of
+    ''' MODBUS从站站号排列. They act only when the mode box reads "MODBUS C连接". TCP fills in the station
+    ''' number MODBUS从站站号排列 picks for the slot and enables its fields. Any other protocol zeroes
+    ''' and disables them.
     ''' </summary>
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         If ComboBox2.Text = "MODBUS C连接" Then
             If ComboBox1.Text = "TCP" Then
-                ' NumericUpDown.Value throws if the stored number lies outside the control's
+                ' NumericUpDown.Value throws if the picked number lies outside the control's
                 ' Minimum–Maximum range.
                 NumericUpDown4.Value = MODBUS从站站号排列(0)
                 NumericUpDown4.Enabled = True
@@ -225,7 +226,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 1, array index 1. Same rule as ComboBox1.
+    ''' Channel 1, slot 1. Same rule as ComboBox1.
     ''' </summary>
     Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
         If ComboBox3.Text = "MODBUS C连接" Then
@@ -244,7 +245,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 2, array index 2.
+    ''' Channel 2, slot 2.
     ''' </summary>
     Private Sub ComboBox6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox6.SelectedIndexChanged
         If ComboBox5.Text = "MODBUS C连接" Then
@@ -263,7 +264,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 3, array index 3.
+    ''' Channel 3, slot 3.
     ''' </summary>
     Private Sub ComboBox8_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox8.SelectedIndexChanged
         If ComboBox7.Text = "MODBUS C连接" Then
@@ -282,7 +283,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 4, array index 4.
+    ''' Channel 4, slot 4.
     ''' </summary>
     Private Sub ComboBox10_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox10.SelectedIndexChanged
         If ComboBox9.Text = "MODBUS C连接" Then
@@ -301,7 +302,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 5, array index 5.
+    ''' Channel 5, slot 5.
     ''' </summary>
     Private Sub ComboBox12_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox12.SelectedIndexChanged
         If ComboBox11.Text = "MODBUS C连接" Then
@@ -320,7 +321,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 6, array index 6.
+    ''' Channel 6, slot 6.
     ''' </summary>
     Private Sub ComboBox14_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox14.SelectedIndexChanged
         If ComboBox13.Text = "MODBUS C连接" Then
@@ -339,7 +340,7 @@ L0:
     End Sub
 
     ''' <summary>
-    ''' Channel 7, array index 7, the last slot of MODBUS从站站号排列.
+    ''' Channel 7, slot 7, the last slot MODBUS从站站号排列 handles.
     ''' </summary>
     Private Sub ComboBox16_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox16.SelectedIndexChanged
         If ComboBox15.Text = "MODBUS C连接" Then
@@ -376,8 +377,8 @@ Module Module1
     Private PortNumber As Integer = 5001
     Private Prompted As Boolean = False
     ''' <summary>
-    ''' Starts the listener thread, which then runs for the life of the process, and runs the main
-    ''' form until the program ends.
+    ''' Starts the listener thread if its port can be bound (it then runs for the life of the
+    ''' process), and runs the main form until the program ends.
     ''' </summary>
     Sub Main()
         StartListener()
@@ -391,18 +392,18 @@ Module Module1
 
         ' Binds once. Any exception, such as no address or the port in use, ends the attempt, and
         ' the program then runs without the listener.
-        Dim Connected As Boolean = False
-        While Not Connected
+        Dim 已绑定 As Boolean = False
+        While Not 已绑定
             Try
                 ' Binds to the first address the host name resolves to, so only datagrams sent to
                 ' that one address on PortNumber are received.
                 myEP = New IPEndPoint(Dns.GetHostByName(Dns.GetHostName()).AddressList(0), PortNumber)
 
 
-                ' UDP, so there is no connection. Connected only means the socket is bound.
+                ' UDP, so there is no connection, only a bound socket.
                 listener = New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
                 listener.Bind(myEP)
-                Connected = True
+                已绑定 = True
             Catch ex As Exception
                 Exit Sub
             End Try
@@ -420,7 +421,7 @@ Module Module1
         While True
             ' Blocks until a datagram arrives. The byte count and contents are not used. Each
             ' datagram only resets Prompted.
-            Dim b As Integer = listener.Receive(buffer)
+            listener.Receive(buffer)
             Prompted = False
         End While
 

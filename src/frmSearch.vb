@@ -189,7 +189,7 @@ Public Class 搜索设置
         Dim item As Byte = 255
         ' MultiSelect is off, so this yields the single selected row's index.
         For i = 0 To ListView1.SelectedItems.Count - 1
-            item = CByte(ListView1.SelectedItems(i).Index.ToString)
+            item = CByte(ListView1.SelectedItems(i).Index)
         Next
         ' Rows without an address, and a double click with no row selected, leave the window open.
         If item <> 255 AndAlso ListView1.Items(item).SubItems(2).Text <> "" Then
