@@ -1,5 +1,5 @@
 ' 主板替身: 代替 PLC 的 ENET 主板，让 SocketClient 不接硬件也能通讯 (测试和手动试用)。
-' 为什么: 这里没有真主板。它照程序用的协议应答 (frmClient.9/10/11/12/13/14.vb、frmSearch.vb)，
+' 为什么: 这里没有真主板。它照程序用的协议应答 (frmClient.ParamDownload/Serial/EnetSend/ParamDecode/Requests/Monitor.vb、frmSearch.vb)，
 ' 每个应答都由自身状态 (参数存储、口令、登录、错误次数、对时结果、故障记录、CPU 类型、本机地址) 和请求算出。
 ' 全在 127.0.0.1 上: 串口 (socat pty 对的另一端)、TCP 5556、UDP 5559 (搜索)。
 ' 网络上照原样发字节: 程序因完整性检查失败而把收到的字节异或 86，由此超时是预期的，这里不补偿。
