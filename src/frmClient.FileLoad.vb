@@ -136,8 +136,8 @@ Partial Public Class frmClient
                 End If
             Loop
             Finally
-            ' Closes file number 1, also when a bad value stops the load.
-            FileClose(1)
+                ' Closes file number 1, also when a bad value stops the load.
+                FileClose(1)
             End Try
             索引 = InStrRev(文件路径, "\", Len(文件路径), vbBinaryCompare)
             设置文件名 = Mid(文件路径, 索引 + 1, Len(文件路径) - 索引)

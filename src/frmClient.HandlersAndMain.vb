@@ -392,22 +392,18 @@ Module Module1
 
         ' Binds once. Any exception, such as no address or the port in use, ends the attempt, and
         ' the program then runs without the listener.
-        Dim 已绑定 As Boolean = False
-        While Not 已绑定
-            Try
-                ' Binds to the first address the host name resolves to, so only datagrams sent to
-                ' that one address on PortNumber are received.
-                myEP = New IPEndPoint(Dns.GetHostByName(Dns.GetHostName()).AddressList(0), PortNumber)
+        Try
+            ' Binds to the first address the host name resolves to, so only datagrams sent to
+            ' that one address on PortNumber are received.
+            myEP = New IPEndPoint(Dns.GetHostByName(Dns.GetHostName()).AddressList(0), PortNumber)
 
 
-                ' UDP, so there is no connection, only a bound socket.
-                listener = New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
-                listener.Bind(myEP)
-                已绑定 = True
-            Catch ex As Exception
-                Exit Sub
-            End Try
-        End While
+            ' UDP, so there is no connection, only a bound socket.
+            listener = New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
+            listener.Bind(myEP)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         ' A new Thread is a foreground thread by default, so it keeps the process alive after Main
         ' returns.
