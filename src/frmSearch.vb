@@ -26,9 +26,6 @@ Public Class 搜索设置
         Next
         接收个数 = 0
         Try
-            ' Broadcast to every host on the local segment at port 5559, unless the setting names
-            ' another address.
-            udp.Connect(My.Settings.搜索地址, 5559)
             SendData(0) = &H5C
             SendData(1) = &H0
             SendData(2) = &H0
@@ -93,7 +90,10 @@ Public Class 搜索设置
             '-------------------
             Button1.Enabled = False
             ListView1.Enabled = False
-            udp.Send(SendData, SendData.Length)
+            ' Broadcast to every host on the local segment at port 5559, unless the setting names
+            ' another address. Sent unconnected: a socket connected to the board would take its
+            ' answer before Close, and the listener on the same port would never see it.
+            udp.Send(SendData, SendData.Length, My.Settings.搜索地址, 5559)
             udp.Close()
             Timer1.Enabled = True
         Catch ex As Exception
